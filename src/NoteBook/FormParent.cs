@@ -33,6 +33,8 @@ namespace NoteBook {
 		private System.Windows.Forms.MenuItem menuItem1;
 		private System.Windows.Forms.MenuItem menuItem2;
 		private System.ComponentModel.Container components = null;
+		// Set once exit is confirmed: Application.Exit raises Closing, which calls Exit again.
+		private bool exiting = false;
 		
 		public FormParent() {
 			InitializeComponent();
@@ -127,6 +129,8 @@ namespace NoteBook {
 		/// Exit from notebook
 		/// </summary>
 		private void Exit() { 
+			if(exiting)
+				return;
 
 			string sMessageBoxText = "Would you like close NoteBook?";
 
@@ -147,6 +151,7 @@ namespace NoteBook {
  if ( result == DialogResult.Yes )
   {
   	// Closes every open note window and ends the loop started in Main.
+  	exiting = true;
   	Application.Exit();
   }
 }

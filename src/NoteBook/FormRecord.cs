@@ -50,6 +50,13 @@ namespace NoteBook {
 		Service _recordService;
 		NotebookRecord _record;
 
+		public FormRecord() {
+			InitializeComponent();
+			_filename = String.Empty;
+			_record = new NotebookRecord(_recordData, _recordService);
+			leaks = new ArrayList();
+		}
+
 		/// <summary>
 		/// Filename property
 		/// </summary>

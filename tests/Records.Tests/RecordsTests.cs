@@ -1,0 +1,164 @@
+using System;
+using System.IO;
+using System.Reflection;
+using System.Runtime.Serialization;
+using System.Runtime.Serialization.Formatters.Binary;
+using System.Windows.Forms;
+using NoteBook;
+using Xunit;
+
+public class RecordsTests : IDisposable {
+	readonly FormParent parent = new FormParent();
+	readonly string file = Path.Combine(Path.GetTempPath(), "records-test-" + Guid.NewGuid().ToString("N") + ".ntr");
+
+	public RecordsTests() {
+		parent.Show();
+	}
+
+	public void Dispose() {
+		if (answering != null)
+			answering.Dispose();
+		File.Delete(file);
+		foreach (Form child in parent.MdiChildren)
+			child.Dispose();
+		parent.Dispose();
+	}
+
+	static void Invoke(object target, string method, params object[] args) {
+		target.GetType().GetMethod(method, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).Invoke(target, args);
+	}
+
+	static T Find<T>(Form form, string name) where T : Control {
+		return (T)form.Controls.Find(name, true)[0];
+	}
+
+	Timer answering;
+	int prompts;
+
+	/// <summary>Answers each modal window (message box or dialog) in turn with the next result; the last one repeats.</summary>
+	void Answer(params DialogResult[] results) {
+		Form answered = null;
+		answering = new Timer { Interval = 100 };
+		answering.Tick += delegate {
+			foreach (Form open in Application.OpenForms) {
+				if (open.Modal && open != answered) {
+					answered = open;
+					open.DialogResult = results[Math.Min(prompts++, results.Length - 1)];
+					return;
+				}
+			}
+		};
+		answering.Start();
+	}
+
+	FormRecord NewRecord() {
+		Invoke(parent, "menuNew_Click", parent, EventArgs.Empty);
+		return (FormRecord)parent.MdiChildren[parent.MdiChildren.Length - 1];
+	}
+
+	FormRecord Open(string path) {
+		using (Stream stream = File.OpenRead(path)) {
+			BinaryFormatter formatter = new BinaryFormatter();
+			formatter.Binder = (SerializationBinder)Activator.CreateInstance(typeof(FormRecord).Assembly.GetType("NoteBook.NotebookRecordBinder"));
+			FormRecord form = new FormRecord();
+			form.MdiParent = parent;
+			form.SetRecord((NotebookRecord)formatter.Deserialize(stream));
+			form.Filename = path;
+			form.Show();
+			return form;
+		}
+	}
+
+	[Fact]
+	public void NewRecordOpensAsChildWithSaveItemsOn() {
+		FormRecord form = NewRecord();
+		Assert.Equal("Noname Record", form.Text);
+		Assert.Same(parent, form.MdiParent);
+		Assert.Equal(String.Empty, form.Filename);
+	}
+
+	[Fact]
+	public void SavedRecordOpensWithEveryField() {
+		FormRecord form = NewRecord();
+		Find<TextBox>(form, "txtCaption").Text = "Покупки";
+		Find<DateTimePicker>(form, "dateRecord").Value = new DateTime(2024, 3, 15);
+		Find<RichTextBox>(form, "richTextBox").Text = "хлеб, молоко";
+		Find<TrackBar>(form, "trPriority").Value = 75;
+		Find<Panel>(form, "pnlTop").BackColor = System.Drawing.Color.FromArgb(255, 10, 20, 30);
+		form.Filename = file;
+		form.RecordSave();
+		Assert.EndsWith(Path.GetFileName(file), form.Text);
+
+		FormRecord opened = Open(file);
+		Assert.Equal("Покупки", Find<TextBox>(opened, "txtCaption").Text);
+		Assert.Equal(new DateTime(2024, 3, 15), Find<DateTimePicker>(opened, "dateRecord").Value.Date);
+		Assert.Equal("хлеб, молоко", Find<RichTextBox>(opened, "richTextBox").Text);
+		Assert.Equal(75, Find<TrackBar>(opened, "trPriority").Value);
+		Assert.Equal(1, Find<ComboBox>(opened, "cbPriority").SelectedIndex);
+		Assert.Equal(System.Drawing.Color.FromArgb(255, 10, 20, 30).ToArgb(), Find<Panel>(opened, "pnlTop").BackColor.ToArgb());
+
+		Find<TextBox>(opened, "txtCaption").Text = "Покупки на завтра";
+		Invoke(opened, "btnSave_Click", opened, EventArgs.Empty);
+		Assert.Equal("Покупки на завтра", Find<TextBox>(Open(file), "txtCaption").Text);
+	}
+
+	[Fact]
+	public void ColourButtonPaintsTopPanel() {
+		FormRecord form = NewRecord();
+		Find<Panel>(form, "pnlTop").BackColor = System.Drawing.Color.Red;
+		Answer(DialogResult.OK);
+		Invoke(form, "btColorChange_Click", form, EventArgs.Empty);
+		Assert.Equal(1, prompts);
+		Assert.NotEqual(System.Drawing.Color.Red.ToArgb(), Find<Panel>(form, "pnlTop").BackColor.ToArgb());
+	}
+
+	[Fact]
+	public void DeleteRemovesFileOnlyWhenConfirmed() {
+		FormRecord form = NewRecord();
+		form.Filename = file;
+		form.RecordSave();
+		Answer(DialogResult.Cancel, DialogResult.OK);
+		form.RecordDelete();
+		Assert.True(File.Exists(file));
+		form.RecordDelete();
+		Assert.False(File.Exists(file));
+		Assert.True(form.IsDisposed);
+	}
+
+	[Fact]
+	public void PriorityComboAndTrackBarFollowEachOther() {
+		FormRecord form = NewRecord();
+		ComboBox combo = Find<ComboBox>(form, "cbPriority");
+		TrackBar track = Find<TrackBar>(form, "trPriority");
+		combo.SelectedIndex = 0;
+		Invoke(form, "cbPriority_SelectionChangeCommitted", combo, EventArgs.Empty);
+		Assert.Equal(100, track.Value);
+		track.Value = 25;
+		Assert.Equal(3, combo.SelectedIndex);
+		track.Value = 40;
+		Assert.Equal(3, combo.SelectedIndex);
+	}
+
+	[Fact]
+	public void RecordFileRefusesOtherTypes() {
+		using (MemoryStream stream = new MemoryStream()) {
+			new BinaryFormatter().Serialize(stream, new System.Collections.ArrayList { "x" });
+			stream.Position = 0;
+			BinaryFormatter formatter = new BinaryFormatter();
+			formatter.Binder = (SerializationBinder)Activator.CreateInstance(typeof(FormRecord).Assembly.GetType("NoteBook.NotebookRecordBinder"));
+			Assert.Throws<SerializationException>(() => formatter.Deserialize(stream));
+		}
+	}
+
+	[Fact]
+	public void ExitClosesOnlyWhenConfirmedAndAsksOnce() {
+		Answer(DialogResult.No, DialogResult.Yes, DialogResult.No);
+		Invoke(parent, "menuExit_Click", parent, EventArgs.Empty);
+		Assert.True(parent.Visible);
+		Invoke(parent, "menuExit_Click", parent, EventArgs.Empty);
+		Application.DoEvents(); // takes the quit message that Application.Exit posts
+		Assert.False(parent.Visible);
+		Assert.Equal(2, prompts);
+
+	}
+}
