@@ -612,12 +612,10 @@ namespace disegno
 			try
 			{
 				int linee = textBox1.Lines.Length;
-				// Each line break in a multiline TextBox is CR LF, so two characters per break are
-				// subtracted. For example, "ab\r\ncd" has TextLength 6 and 2 lines, giving 6 - (4
-				// - 2) = 4 characters.
-				int caratteri = textBox1.TextLength - ((linee * 2) - 2);
-				// Lines is empty when the text is empty, and the formula would then report 2
-				// characters, so the empty case is forced to one line and zero characters.
+				// Line breaks are not counted, whether CR LF or LF: "ab\r\ncd" has 4 characters.
+				int caratteri = string.Concat(textBox1.Lines).Length;
+				// Lines is empty when the text is empty, so the empty case is forced to one line
+				// and zero characters.
 				if ( linee == 0 )
 				{
 					linee = 1;
@@ -864,7 +862,7 @@ namespace disegno
 			// 
 			// menuStrip1
 			// 
-			this.menuStrip1.AutoSize = false;
+			this.menuStrip1.AutoSize = true;
 			this.menuStrip1.BackColor = System.Drawing.Color.Transparent;
 			this.menuStrip1.Dock = System.Windows.Forms.DockStyle.None;
 			this.menuStrip1.Items.AddRange(new System.Windows.Forms.ToolStripItem[] {
