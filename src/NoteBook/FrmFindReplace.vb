@@ -3,8 +3,8 @@ Imports System.Runtime.InteropServices
 Namespace NoteBook
 Public Class FrmFindReplace
     ''' <summary>
-    ''' position carries the 1-based index of the last match between the Find Again and Replace
-    ''' Again clicks; 0 means search from the start.
+    ''' position carries the 1-based index of the last match from Find and Find Again to the next
+    ''' Find Again or Replace Again click; 0 means search from the start.
     ''' </summary>
     Dim position As Integer
     Dim textstart As Integer
@@ -27,6 +27,7 @@ Public Class FrmFindReplace
 
                 ' SelectionStart is 0-based, so an InStr result of 5 selects from index 4.
                 FrmMain.Text1.SelectionStart = textstart - 1
+                position = textstart
 
                 FrmMain.Text1.SelectionLength = Len(txtFind.Text)
                 FrmMain.Text1.Focus()
@@ -50,8 +51,8 @@ Public Class FrmFindReplace
 
     Private Sub btFindAgain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btFindAgain.Click
         Try
-            ' Resumes past the last match: a match at 10 makes the next search start at 12.
-            position = InStr(position + 2, FrmMain.Text1.Text, txtFind.Text, CompareMethod.Text)
+            ' Resumes past the last match: a match at 10 makes the next search start at 11.
+            position = InStr(position + 1, FrmMain.Text1.Text, txtFind.Text, CompareMethod.Text)
             If position > 0 Then
                 btFindAgain.Enabled = True
                 btReplace.Enabled = True

@@ -152,6 +152,7 @@ Public Class FrmMain
     End Sub
 
     Private Sub NewFile_Click(sender As Object, e As EventArgs) Handles NewFile.Click
+        intmsg = MsgBoxResult.No
         If (BlnChanged = True) Then
             intmsg = MsgBox("The document is not saved. Would you like to save it now?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Save Document")
         End If

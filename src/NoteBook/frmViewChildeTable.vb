@@ -29,7 +29,8 @@ Public Class frmViewChildeTable
             ' Set before Show so the selected CID is in place when the detail form opens.
             gv_childInt = c
             frmDetailView.Show()
-            Me.Close()
+            ' Closed after the click is handled: under Mono the grid still reads the clicked cell.
+            Me.BeginInvoke(New MethodInvoker(AddressOf Close))
 
         End If
     End Sub
@@ -117,7 +118,7 @@ Public Class frmViewChildeTable
     End Sub
 
     Private Sub btnBack_Click(sender As Object, e As EventArgs) Handles btnBack.Click
-        frmStart.Show()
+        FrmMain.Show()
         Me.Close()
     End Sub
 End Class

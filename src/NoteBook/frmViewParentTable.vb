@@ -34,7 +34,8 @@ Public Class frmViewParentTable
             ' The globals are filled first, then the entries form is shown, since its load reads
             ' them straight away.
             frmViewChildeTable.Show()
-            Me.Close()
+            ' Closed after the click is handled: under Mono the grid still reads the clicked cell.
+            Me.BeginInvoke(New MethodInvoker(AddressOf Close))
 
         End If
     End Sub
@@ -121,7 +122,7 @@ Public Class frmViewParentTable
     End Sub
 
     Private Sub btnBack_Click(sender As Object, e As EventArgs) Handles btnBack.Click
-        frmStart.Show()
+        FrmMain.Show()
         Me.Close()
     End Sub
 End Class
