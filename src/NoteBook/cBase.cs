@@ -333,8 +333,8 @@ namespace Notebook
 			
 			SettingData.Tables["KeySettings"].Rows[0]["HM_ShowHideNoteList"] = (uint)KeyModifiers.None;
 			SettingData.Tables["KeySettings"].Rows[0]["HM_ShowHideCalculator"] = (uint)KeyModifiers.None;
-			SettingData.Tables["KeySettings"].Rows[0]["HM_NewNote"] = (uint)(KeyModifiers.ALT | KeyModifiers.CTRL);
-			SettingData.Tables["KeySettings"].Rows[0]["HM_LastNote"] = (uint)(KeyModifiers.ALT | KeyModifiers.CTRL);
+			SettingData.Tables["KeySettings"].Rows[0]["HM_NewNote"] = (uint)(KeyModifiers.Alt | KeyModifiers.Control);
+			SettingData.Tables["KeySettings"].Rows[0]["HM_LastNote"] = (uint)(KeyModifiers.Alt | KeyModifiers.Control);
 
 			
 			SettingData.Tables["CommonSettings"].Rows[0]["NoteBasePath"] = Application.StartupPath + "\\Notes_" + Environment.UserName + ".dat";

@@ -143,9 +143,13 @@ namespace Notebook
                 n.Text = Clipboard.GetText();
             n.OnChange += new EventHandler(n_OnChange);
             n.Show(true, fNoteShow.NoteViewMode.NoteEditText);
-            // A note whose text is still empty at this point is not added to cBase.
+            // The window is not modal: a note still empty here is added to cBase once its text is
+            // saved, and one never given text is not added.
             if (n.Text == "")
+            {
+                n.OnChange += delegate { if (n.Text != "" && !cBase.aNotes.Contains(n)) { cBase.AddNote(n); FillNoteList(); } };
                 return;
+            }
             cBase.AddNote(n);
             FillNoteList();
         }
@@ -554,11 +558,14 @@ namespace Notebook
         {
             if (dlgOpenNotes.ShowDialog() == DialogResult.Cancel)
                 return;
-            // Save and the list refresh run whether or not Load succeeded.
+            // A file that is not a notes file leaves the present notes as they were. Save and the
+            // list refresh run either way; loaded notes get their OnChange refresh again.
             if (!cBase.Load(dlgOpenNotes.FileName))
             {
                 MessageBox.Show("Указанный файл не является файлом заметок, или создан более ранней версией", "Ошибка открытия файла", MessageBoxButtons.OK, MessageBoxIcon.Error);
+                cBase.Load(cBase.NoteBasePath);
             }
+            SubscribeToPresentNotes();
             cBase.Save();
             FillNoteList();
         }
