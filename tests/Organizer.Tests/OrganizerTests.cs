@@ -25,10 +25,7 @@ namespace Organizer.Tests
 
         public OrganizerFixture()
         {
-            // Without a settings file cBase's first use waits on a message box.
-            string path = Path.Combine(Application.StartupPath, "Settings_" + Environment.UserName + ".xml");
-            if (!File.Exists(path))
-                File.WriteAllText(path, "<Settings><CommonSettings><ProgramVersion>3</ProgramVersion></CommonSettings></Settings>");
+            T.WriteSettingsIfMissing();
             notesPath = (string)T.Get("NoteBasePath");
             notes = new List<cNote>(T.Notes);
             T.Set("NoteBasePath", NotesPath);
@@ -73,6 +70,17 @@ namespace Organizer.Tests
     {
         public const BindingFlags Any = BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance | BindingFlags.Static;
         public static readonly Type Base = typeof(fMainForm).Assembly.GetType("Notebook.cBase");
+
+        /// <summary>
+        /// Without a settings file cBase's first use waits on a message box; one setting is enough
+        /// for it to load the file instead.
+        /// </summary>
+        public static void WriteSettingsIfMissing()
+        {
+            string path = Path.Combine(Application.StartupPath, "Settings_" + Environment.UserName + ".xml");
+            if (!File.Exists(path))
+                File.WriteAllText(path, "<Settings><CommonSettings><ProgramVersion>3</ProgramVersion></CommonSettings></Settings>");
+        }
 
         public static List<cNote> Notes
         {

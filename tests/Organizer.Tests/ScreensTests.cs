@@ -3,7 +3,6 @@ using System.Data;
 using System.Drawing;
 using System.IO;
 using System.Linq;
-using System.Reflection;
 using System.Windows.Forms;
 using Notebook;
 using Xunit;
@@ -17,33 +16,14 @@ namespace Organizer.Tests
     /// </summary>
     public class ScreensTests
     {
-        const BindingFlags Any = BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance | BindingFlags.Static;
-        static readonly Type Base = typeof(fMainForm).Assembly.GetType("Notebook.cBase");
-        static readonly Type Keyboard = Base.GetNestedType("KeyboardSettings");
+        static readonly Type Keyboard = T.Base.GetNestedType("KeyboardSettings");
         static readonly Type Calculator = typeof(fMainForm).Assembly.GetType("Notebook.cCalculator");
         static readonly fMainForm Main;
 
         static ScreensTests()
         {
-            // Without a settings file cBase's first use waits on a message box; one setting is
-            // enough for it to load the file instead.
-            string path = Path.Combine(Application.StartupPath, "Settings_" + Environment.UserName + ".xml");
-            if (!File.Exists(path))
-                File.WriteAllText(path, "<Settings><CommonSettings><ProgramVersion>3</ProgramVersion></CommonSettings></Settings>");
+            T.WriteSettingsIfMissing();
             Main = new fMainForm();
-        }
-
-        static object Field(object o, string name)
-        {
-            return o.GetType().GetField(name, Any).GetValue(o);
-        }
-
-        /// <summary>Calls a method of an object, or a static one of a type.</summary>
-        static object Call(object target, string name, params object[] args)
-        {
-            Type t = target as Type ?? target.GetType();
-            try { return t.GetMethod(name, Any).Invoke(target is Type ? null : target, args); }
-            catch (TargetInvocationException e) { throw e.InnerException; }
         }
 
         static object Get(Type t, string name)
@@ -56,53 +36,35 @@ namespace Organizer.Tests
             t.GetProperty(name).SetValue(null, value);
         }
 
-        /// <summary>
-        /// Acts on the first visible form of type T from a timer, which keeps ticking inside the
-        /// modal loop that shows it.
-        /// </summary>
-        static void When<T>(Action<T> act) where T : Form
-        {
-            Timer timer = new Timer { Interval = 50 };
-            timer.Tick += (s, e) =>
-            {
-                T f = Application.OpenForms.OfType<T>().FirstOrDefault(x => x.Visible);
-                if (f == null)
-                    return;
-                timer.Stop();
-                act(f);
-            };
-            timer.Start();
-        }
-
         static void Click(Form f, string button)
         {
-            ((Button)Field(f, button)).PerformClick();
+            (T.F<Button>(f, button)).PerformClick();
         }
 
         static string Calc(string expression)
         {
-            return (string)Call(Calculator, "Calculate", Call(Calculator, "ConvertToRPN", expression));
+            return (string)T.Call(Calculator, "Calculate", T.Call(Calculator, "ConvertToRPN", expression));
         }
 
         [Fact]
         public void Calculator_ToolbarShowsAndHides_GivesResultOrMessage_CopiesWhenAsked()
         {
-            fCalculator calc = (fCalculator)Field(Main, "CalculatorForm");
-            object autoCopy = Get(Base, "ResultAutoCopy");
+            fCalculator calc = T.F<fCalculator>(Main, "CalculatorForm");
+            object autoCopy = Get(T.Base, "ResultAutoCopy");
             try
             {
-                Call(Main, "toolStripButton1_Click", null, EventArgs.Empty);
+                T.Call(Main, "toolStripButton1_Click", null, EventArgs.Empty);
                 Assert.True(calc.Visible);
-                TextBox expression = (TextBox)Field(calc, "tbExpression");
-                TextBox result = (TextBox)Field(calc, "tbResult");
+                TextBox expression = T.F<TextBox>(calc, "tbExpression");
+                TextBox result = T.F<TextBox>(calc, "tbResult");
 
-                Set(Base, "ResultAutoCopy", true);
+                Set(T.Base, "ResultAutoCopy", true);
                 expression.Text = "5/2";
                 Click(calc, "bCalculate");
                 Assert.Equal("2,5", result.Text);
                 Assert.Equal("2,5", Clipboard.GetText());
 
-                Set(Base, "ResultAutoCopy", false);
+                Set(T.Base, "ResultAutoCopy", false);
                 expression.Text = "1+2*3";
                 Click(calc, "bCalculate");
                 Assert.Equal("7", result.Text);
@@ -112,52 +74,52 @@ namespace Organizer.Tests
                 Click(calc, "bCalculate");
                 Assert.Equal("Несогласованные скобки", result.Text);
 
-                Call(Main, "toolStripButton1_Click", null, EventArgs.Empty);
+                T.Call(Main, "toolStripButton1_Click", null, EventArgs.Empty);
                 Assert.False(calc.Visible);
             }
             finally
             {
-                Set(Base, "ResultAutoCopy", autoCopy);
+                Set(T.Base, "ResultAutoCopy", autoCopy);
             }
         }
 
         [Fact]
         public void Settings_CancelChangesNothing_OkSavesAndTakesEffectAtOnce()
         {
-            string path = (string)Get(Base, "SettingPath");
-            Size size = (Size)Get(Base, "ReminderSize");
-            object hideOnClose = Get(Base, "HideOnClose");
+            string path = (string)Get(T.Base, "SettingPath");
+            Size size = (Size)Get(T.Base, "ReminderSize");
+            object hideOnClose = Get(T.Base, "HideOnClose");
             Keys key = (Keys)Get(Keyboard, "HK_ShowHideCalculator");
             KeyModifiers mod = (KeyModifiers)Get(Keyboard, "HM_ShowHideCalculator");
-            IMessageFilter hotKeys = (IMessageFilter)Base.GetField("HotKeys").GetValue(null);
+            IMessageFilter hotKeys = (IMessageFilter)T.Base.GetField("HotKeys").GetValue(null);
             try
             {
-                Call(Base, "SaveSettings");
+                T.Call(T.Base, "SaveSettings");
                 byte[] before = File.ReadAllBytes(path);
-                When<fSettings>(f =>
+                T.When(x => x is fSettings, f =>
                 {
-                    ((NumericUpDown)Field(f, "numWidth")).Value = 999;
+                    (T.F<NumericUpDown>(f, "numWidth")).Value = 999;
                     Click(f, "bCancel");
                 });
-                Call(Main, "toolStripButton2_Click", null, EventArgs.Empty);
+                T.Call(Main, "toolStripButton2_Click", null, EventArgs.Empty);
                 Assert.Equal(before, File.ReadAllBytes(path));
-                Assert.Equal(size, Get(Base, "ReminderSize"));
+                Assert.Equal(size, Get(T.Base, "ReminderSize"));
 
                 decimal shownWidth = 0;
-                When<fSettings>(f =>
+                T.When(x => x is fSettings, f =>
                 {
-                    shownWidth = ((NumericUpDown)Field(f, "numWidth")).Value;
-                    ((NumericUpDown)Field(f, "numWidth")).Value = 321;
-                    ((CheckBox)Field(f, "chkHideOnClose")).Checked = false;
-                    When<fSetHotKey>(k =>
+                    shownWidth = (T.F<NumericUpDown>(f, "numWidth")).Value;
+                    (T.F<NumericUpDown>(f, "numWidth")).Value = 321;
+                    (T.F<CheckBox>(f, "chkHideOnClose")).Checked = false;
+                    T.When(x => x is fSetHotKey, k =>
                     {
-                        Call(k, "fSetHotKey_KeyDown", k, new KeyEventArgs(Keys.F7 | Keys.Control | Keys.Shift));
-                        Call(k, "fSetHotKey_KeyUp", k, new KeyEventArgs(Keys.F7));
+                        T.Call(k, "fSetHotKey_KeyDown", k, new KeyEventArgs(Keys.F7 | Keys.Control | Keys.Shift));
+                        T.Call(k, "fSetHotKey_KeyUp", k, new KeyEventArgs(Keys.F7));
                     });
                     Click(f, "bKeyCalculator");
                     Click(f, "bOK");
                 });
-                Call(Main, "toolStripButton2_Click", null, EventArgs.Empty);
+                T.Call(Main, "toolStripButton2_Click", null, EventArgs.Empty);
                 Assert.Equal(size.Width, (int)shownWidth);
 
                 DataSet saved = new DataSet();
@@ -170,7 +132,7 @@ namespace Organizer.Tests
                 // In force at once: a user's close is no longer turned into hiding, and the new
                 // hotkey reaches a calculator.
                 FormClosingEventArgs closing = new FormClosingEventArgs(CloseReason.UserClosing, false);
-                Call(Main, "fMainForm_FormClosing", Main, closing);
+                T.Call(Main, "fMainForm_FormClosing", Main, closing);
                 Assert.False(closing.Cancel);
                 Func<int> shown = () => Application.OpenForms.OfType<fCalculator>().Count(c => c.Visible);
                 int shownBefore = shown();
@@ -181,12 +143,12 @@ namespace Organizer.Tests
             }
             finally
             {
-                Call(hotKeys, "ReRegister", Keys.F7, KeyModifiers.Control | KeyModifiers.Shift, key, mod);
+                T.Call(hotKeys, "ReRegister", Keys.F7, KeyModifiers.Control | KeyModifiers.Shift, key, mod);
                 Set(Keyboard, "HK_ShowHideCalculator", key);
                 Set(Keyboard, "HM_ShowHideCalculator", mod);
-                Set(Base, "ReminderSize", size);
-                Set(Base, "HideOnClose", hideOnClose);
-                Call(Base, "SaveSettings");
+                Set(T.Base, "ReminderSize", size);
+                Set(T.Base, "HideOnClose", hideOnClose);
+                T.Call(T.Base, "SaveSettings");
             }
         }
 
@@ -194,13 +156,13 @@ namespace Organizer.Tests
         public void About_OpensFromHelpButtonWithVersion_ClosesWithOk()
         {
             string version = null;
-            When<About>(a =>
+            T.When(x => x is About, a =>
             {
-                version = ((Label)Field(a, "lVersion")).Text;
+                version = (T.F<Label>(a, "lVersion")).Text;
                 Click(a, "bOK");
             });
-            Call(Main, "tsbHelp_Click", null, EventArgs.Empty);
-            Assert.Equal("Версия " + Get(Base, "ProgramVersion"), version);
+            T.Call(Main, "tsbHelp_Click", null, EventArgs.Empty);
+            Assert.Equal("Версия " + Get(T.Base, "ProgramVersion"), version);
         }
 
         [Theory]
@@ -231,38 +193,38 @@ namespace Organizer.Tests
         public void Settings_SavedThenLoaded_ComeBackWithTheirTypes()
         {
             string[] names = { "ReminderSize", "DefaultColor", "DeleteOldNotesInterval", "DeleteOldNotes", "NoteViewSound", "ReminderFadeSteps" };
-            object[] original = names.Select(n => Get(Base, n)).ToArray();
+            object[] original = names.Select(n => Get(T.Base, n)).ToArray();
             Keys key = (Keys)Get(Keyboard, "HK_NewNote");
             KeyModifiers mod = (KeyModifiers)Get(Keyboard, "HM_NewNote");
             object[] stored = { new Size(310, 220), Color.FromArgb(255, 10, 20, 30), new TimeSpan(1, 2, 3, 4), !(bool)original[3], "x\\y.wav", 7 };
             try
             {
                 for (int i = 0; i < names.Length; i++)
-                    Set(Base, names[i], stored[i]);
+                    Set(T.Base, names[i], stored[i]);
                 Set(Keyboard, "HK_NewNote", Keys.F11);
                 Set(Keyboard, "HM_NewNote", KeyModifiers.Alt | KeyModifiers.Shift);
-                Assert.True((bool)Call(Base, "SaveSettings"));
+                Assert.True((bool)T.Call(T.Base, "SaveSettings"));
 
                 for (int i = 0; i < names.Length; i++)
-                    Set(Base, names[i], original[i]);
+                    Set(T.Base, names[i], original[i]);
                 Set(Keyboard, "HK_NewNote", key);
                 Set(Keyboard, "HM_NewNote", mod);
                 // LoadSettings runs once a process, into an empty set; emptying it stands for the
                 // restart.
-                ((DataSet)Base.GetField("LoadedSettingData", Any).GetValue(null)).Reset();
-                Assert.True((bool)Call(Base, "LoadSettings"));
+                ((DataSet)T.Base.GetField("LoadedSettingData", T.Any).GetValue(null)).Reset();
+                Assert.True((bool)T.Call(T.Base, "LoadSettings"));
 
-                Assert.Equal(stored, names.Select(n => Get(Base, n)).ToArray());
+                Assert.Equal(stored, names.Select(n => Get(T.Base, n)).ToArray());
                 Assert.Equal(Keys.F11, Get(Keyboard, "HK_NewNote"));
                 Assert.Equal(KeyModifiers.Alt | KeyModifiers.Shift, Get(Keyboard, "HM_NewNote"));
             }
             finally
             {
                 for (int i = 0; i < names.Length; i++)
-                    Set(Base, names[i], original[i]);
+                    Set(T.Base, names[i], original[i]);
                 Set(Keyboard, "HK_NewNote", key);
                 Set(Keyboard, "HM_NewNote", mod);
-                Call(Base, "SaveSettings");
+                T.Call(T.Base, "SaveSettings");
             }
         }
     }
