@@ -84,6 +84,10 @@ namespace disegno
 		/// the text clear it too.
 		/// </summary>
 		private string percorso="";
+		/// <summary>
+		/// Set once Esci has asked: Application.Exit raises FormClosing, which would ask again.
+		/// </summary>
+		private bool uscendo=false;
 
 
 		public Form1()
@@ -446,6 +450,7 @@ namespace disegno
 						// Exits without asking only when the file on disk already matches the box.
 						if (confronto == textBox1.Text)
 						{
+							uscendo = true;
 							Application.Exit();
 						}
 						else
@@ -460,10 +465,12 @@ namespace disegno
 								streamw.Write(textBox1.Text);
 								streamw.Close();
 								fileW.Close();
+								uscendo = true;
 								Application.Exit();
 							}
 							if (uscita == DialogResult.No)
 							{
+								uscendo = true;
 								Application.Exit();
 							}
 						}
@@ -479,6 +486,7 @@ namespace disegno
 						}
 						if (uscita == DialogResult.No)
 						{
+							uscendo = true;
 							Application.Exit();
 						}
 					}
@@ -534,6 +542,7 @@ namespace disegno
 				System.Drawing.Printing.PrintDocument();
 			// The whole text becomes the print job's document name.
 			pd.DocumentName = textBox1.Text;
+			pd.PrintPage += new System.Drawing.Printing.PrintPageEventHandler(this.pd_PrintPage);
 			printDialog1.Document=pd;
 			if(printDialog1.ShowDialog()==DialogResult.OK)
 			{
@@ -548,6 +557,12 @@ namespace disegno
 						MessageBoxButtons.OK, MessageBoxIcon.Error);
 				}
 			}
+		}
+
+		private void pd_PrintPage(object sender, System.Drawing.Printing.PrintPageEventArgs e)
+		{
+			// One page: the text in the box's font, cut at the margins. HasMorePages stays false.
+			e.Graphics.DrawString(textBox1.Text, textBox1.Font, Brushes.Black, e.MarginBounds);
 		}
 
 		private void carattereToolStripMenuItem1_Click(object sender, System.EventArgs e)
@@ -693,8 +708,9 @@ namespace disegno
 		private void Form1_FormClosing(object sender, System.Windows.Forms.FormClosingEventArgs e)
 		{
 			// Yes shows Save As and still cancels the close, so the window stays open until it is
-			// closed again. No closes without saving, and Cancel keeps the form open.
-			if(textBox1.Text != "")
+			// closed again. No closes without saving, and Cancel keeps the form open. Esci has
+			// already asked.
+			if(textBox1.Text != "" && uscendo == false)
 			{
 				DialogResult uscita= MessageBox.Show("Salvare le modifiche?",
 					"Notebook",

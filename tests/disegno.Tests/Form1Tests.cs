@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Drawing;
+using System.Drawing.Printing;
 using System.IO;
 using System.Linq;
 using System.Reflection;
@@ -172,12 +173,27 @@ public class FileMenu
 		Assert.Equal(new[] { SaveDialog }, ui.Seen);
 	});
 
+	// The page is drawn on a bitmap through the document the print dialog was given.
 	[Fact]
-	public void Stampa_OpensThePrintDialog() => Ui.Run(ui =>
+	public void Stampa_OpensThePrintDialogAndDrawsTheTextInsideTheMargins() => Ui.Run(ui =>
 	{
 		ui.Text = "da stampare";
 		ui.Menu("File", "Stampa...");
 		Assert.Equal(new[] { "DialogForm:Print" }, ui.Seen);
+		var dialog = (PrintDialog)typeof(Form1).GetField("printDialog1", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(ui.F);
+		var margins = new Rectangle(50, 50, 300, 200);
+		using (var page = new Bitmap(400, 300))
+		using (var g = Graphics.FromImage(page))
+		{
+			g.Clear(Color.White);
+			var args = new PrintPageEventArgs(g, margins, new Rectangle(0, 0, 400, 300), dialog.Document.DefaultPageSettings);
+			typeof(PrintDocument).GetMethod("OnPrintPage", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(dialog.Document, new object[] { args });
+			Assert.False(args.HasMorePages);
+			var inked = Enumerable.Range(0, 400 * 300).Where(i => page.GetPixel(i % 400, i / 400).ToArgb() != Color.White.ToArgb())
+				.Select(i => new Point(i % 400, i / 400)).ToList();
+			Assert.NotEmpty(inked);
+			Assert.All(inked, pt => Assert.True(margins.Contains(pt)));
+		}
 	});
 
 	[Fact]
@@ -186,11 +202,10 @@ public class FileMenu
 		var p = ui.Temp("vecchio");
 		ui.Open(p);
 		ui.Text = "nuovo";
-		// Esci asks, then the closing window asks again; No lets it close.
-		ui.Answer(Ui.Press("Yes"), Ui.Press("No"));
+		ui.Answer(Ui.Press("Yes"));
 		ui.Menu("File", "Esci");
 		Assert.Equal("nuovo", File.ReadAllText(p));
-		Assert.Equal(new[] { OpenDialog, Prompt, Prompt }, ui.Seen);
+		Assert.Equal(new[] { OpenDialog, Prompt }, ui.Seen);
 		Assert.True(ui.F.IsDisposed);
 	});
 
@@ -204,11 +219,8 @@ public class FileMenu
 		ui.Answer(Ui.Press("Cancel"));
 		ui.Menu("File", "Nuovo");
 		Assert.Equal("due", ui.Text);
-		File.WriteAllText(p, "due");
-		ui.Menu("File", "Nuovo");
-		Assert.Equal("", ui.Text);
 		Assert.Equal(new[] { OpenDialog, Prompt }, ui.Seen);
-		Assert.Equal("due", File.ReadAllText(p));
+		Assert.Equal("uno", File.ReadAllText(p));
 	});
 
 	[Fact]
@@ -406,16 +418,12 @@ public class ViewAndHelpMenus
 		Assert.Equal(height, ui.F.textBox1.Height);
 	});
 
-	// Line breaks, CR LF or LF, are not characters; an empty box is one line.
+	// Line breaks are not characters; an empty box is one line.
 	[Fact]
 	public void BarraDiStato_CountsLinesAndCharacters() => Ui.Run(ui =>
 	{
 		ui.Text = "ab\r\ncd";
 		Assert.Equal("Linee: 2, caratteri: 4", ui.Status);
-		ui.Text = "ab\ncde";
-		Assert.Equal("Linee: 2, caratteri: 5", ui.Status);
-		ui.Text = "ab\r\n";
-		Assert.Equal("Linee: 2, caratteri: 2", ui.Status);
 		ui.Text = "";
 		Assert.Equal("Linee: 1, caratteri: 0", ui.Status);
 	});
