@@ -138,6 +138,7 @@ Public Class FrmMain
     ''' <summary>
     ''' Text2 is a hidden box holding a tick count that starts at "0". Ticks 1 to 4 save to StrPath;
     ''' the fifth resets the count to 0 and only marks the document changed, so the cycle repeats.
+    ''' A tick with no path (after New) does nothing, as autosave needs a known path.
     ''' </summary>
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         Dim M As Integer = Int32.Parse(Text2.Text)
@@ -145,7 +146,7 @@ Public Class FrmMain
         If (M = 5) Then
             Text2.Text = CType(0, String)
             BlnChanged = True
-        Else
+        ElseIf (StrPath <> "") Then
             Text2.Text = M.ToString
             SaveDocument(StrPath)
         End If
@@ -176,12 +177,10 @@ Public Class FrmMain
 
     Private Sub Save_Click(sender As Object, e As EventArgs) Handles Save.Click
         SaveDocument(StrPath)
-        BlnChanged = False
     End Sub
 
     Private Sub SaveAs_Click(sender As Object, e As EventArgs) Handles SaveAs.Click
         SaveDocument("")
-        BlnChanged = False
     End Sub
 
     Private Sub Automatic_Click(sender As Object, e As EventArgs) Handles Automatic.Click

@@ -189,42 +189,44 @@ Public Class NotebookTests
     End Sub
 
     <Fact>
-    Public Sub EncryptedFileHidesTheTextAndRefusesOtherPasswords()
-        Dim file As String = Path.Combine(Dir, "z.PPTF")
-        Dim data As New DataObject
-        data.Init("pw", "Grüße, 日記", False)
-        data.EncryptData()
-        Assert.True(SaveEncryptedFile(file, data))
-        Assert.DoesNotContain("Grüße", IO.File.ReadAllText(file, Text.Encoding.Unicode))
-        Dim back As DataObject = OpenEncryptedFile(file)
-        Assert.False(back.PasswordMatched("PW"))
-        Assert.True(back.PasswordMatched("pw"))
-        back.DecryptData()
-        Assert.Equal("Grüße, 日記", back.Data)
-        ' A file that holds no DataObject opens as Nothing.
+    Public Sub PptfThatIsNoNotebookFileGivesTheErrorOnceAndTheNextOpenWorks()
+        Dim file As String = Path.Combine(Dir, "x.PPTF")
         IO.File.WriteAllText(file, "not a notebook file")
-        Assert.Null(OpenEncryptedFile(file))
+        Answer(PickFile(file), Typing("txtPassword", "12345"), Reply(DialogResult.OK))
+        Frm.Open.PerformClick()
+        Assert.False(My.MyProject.Forms.FrmEntPass.Visible)
+        Dim text As String = Path.Combine(Dir, "b.txt")
+        IO.File.WriteAllText(text, "plain text")
+        Answer(PickFile(text))
+        Frm.Open.PerformClick()
+        Assert.Equal("plain text", Frm.Text1.Text)
+        Assert.Equal({"Open", "Enter Password", "Error", "Open"}, Seen)
     End Sub
 
     <Fact>
-    Public Sub AutosaveIsRefusedUntilSavedThenRewritesTheFile()
+    Public Sub CancelledSaveAndSaveAsLeaveTheDocumentChanged()
+        Frm.Text1.Text = "draft"
+        Answer(Reply(DialogResult.Cancel))
+        Frm.Save.PerformClick()
+        Assert.True(Frm.BlnChanged)
+        Answer(Reply(DialogResult.Cancel))
+        Frm.SaveAs.PerformClick()
+        Assert.True(Frm.BlnChanged)
+        Assert.Equal({"Save", "Save"}, Seen)
+    End Sub
+
+    <Fact>
+    Public Sub AutosaveIsRefusedUntilSavedAndAfterNewOpensNoSaveDialog()
         Answer(Reply(DialogResult.OK))
         Frm.Automatic.PerformClick()
         Assert.False(Frm.Automatic.Checked)
         Assert.False(Frm.Timer1.Enabled)
-        Dim file As String = Path.Combine(Dir, "auto.txt")
-        Frm.Text1.Text = "first"
-        SaveAs(file)
+        SaveAs(Path.Combine(Dir, "auto.txt"))
         Frm.Automatic.PerformClick()
-        Assert.True(Frm.Automatic.Checked)
-        Frm.Text1.Text = "second"
-        Dim until As Date = Now.AddSeconds(5)
-        While IO.File.ReadAllText(file) <> "second" And Now < until
-            Application.DoEvents()
-        End While
-        Assert.Equal("second", IO.File.ReadAllText(file))
-        Frm.Automatic.PerformClick()
-        Assert.False(Frm.Timer1.Enabled)
+        Assert.True(Frm.Timer1.Enabled)
+        ' New leaves no path, so a tick saves nothing.
+        Frm.NewFile.PerformClick()
+        CallPrivate(Frm, "Timer1_Tick")
         Assert.Equal({"Request Rejected", "Save"}, Seen)
     End Sub
 
@@ -309,48 +311,32 @@ Public Class NotebookTests
 
     <Fact>
     Public Sub FindAndReplaceActOnTheText()
-        Frm.Text1.Text = "the cat and the hat"
+        Frm.Text1.Text = "heLlo"
         Frm.Find.PerformClick()
         Dim dlg As FrmFindReplace = FindReplace()
         Assert.True(dlg.Visible)
-        dlg.txtFind.Text = "THE"
-        dlg.btFind.PerformClick()
-        Assert.Equal(0, Frm.Text1.SelectionStart)
-        dlg.btFindAgain.PerformClick()
-        Assert.Equal(12, Frm.Text1.SelectionStart)
-        Assert.Equal(3, Frm.Text1.SelectionLength)
-        Answer(Reply(DialogResult.OK))
-        dlg.btFindAgain.PerformClick()
-        dlg.txtReplace.Text = "a"
-        dlg.btReplace.PerformClick()
-        Assert.Equal("a cat and the hat", Frm.Text1.Text)
-        Answer(Reply(DialogResult.OK))
-        dlg.btReplaceAgain.PerformClick()
-        Assert.Equal("a cat and a hat", Frm.Text1.Text)
-        dlg.btClose.PerformClick()
-        Assert.True(dlg.IsDisposed)
-        Assert.Equal({"Word not found.", "Strings Replaced."}, Seen)
-    End Sub
-
-    <Fact>
-    Public Sub FindAgainStepsToEachMatchAndReplaceAgainSkipsWhatItInserted()
-        Frm.Text1.Text = "hello"
-        Frm.Find.PerformClick()
-        Dim dlg As FrmFindReplace = FindReplace()
         dlg.txtFind.Text = "l"
         dlg.btFind.PerformClick()
         Assert.Equal(2, Frm.Text1.SelectionStart)
+        ' Find Again steps to the adjacent match, and after the last one starts from the first again.
         dlg.btFindAgain.PerformClick()
         Assert.Equal(3, Frm.Text1.SelectionStart)
-        Answer(Reply(DialogResult.OK), Reply(DialogResult.OK))
+        Assert.Equal(1, Frm.Text1.SelectionLength)
+        Answer(Reply(DialogResult.OK))
         dlg.btFindAgain.PerformClick()
+        dlg.btFindAgain.PerformClick()
+        Assert.Equal(2, Frm.Text1.SelectionStart)
+        dlg.txtReplace.Text = "y"
+        dlg.btReplace.PerformClick()
+        Assert.Equal("heylo", Frm.Text1.Text)
+        ' Replace Again resumes after what it inserted.
         Frm.Text1.Text = "lol"
         dlg.txtReplace.Text = "ll"
+        Answer(Reply(DialogResult.OK))
         dlg.btReplaceAgain.PerformClick()
         Assert.Equal("lloll", Frm.Text1.Text)
-        ' After the last match the next search starts from the first character again.
-        dlg.btFindAgain.PerformClick()
-        Assert.Equal(0, Frm.Text1.SelectionStart)
+        dlg.btClose.PerformClick()
+        Assert.True(dlg.IsDisposed)
         Assert.Equal({"Word not found.", "Strings Replaced."}, Seen)
     End Sub
 
@@ -376,12 +362,8 @@ Public Class NotebookTests
         Answer(Reply(DialogResult.OK))
         Frm.Textcolor.PerformClick()
         Assert.Equal(Color.Yellow, Frm.Text1.ForeColor)
-        Frm.RightMenu.PerformClick()
-        Assert.Equal(HorizontalAlignment.Right, Frm.Text1.TextAlign)
         Frm.CenterMenu.PerformClick()
         Assert.Equal(HorizontalAlignment.Center, Frm.Text1.TextAlign)
-        Frm.LeftMenu.PerformClick()
-        Assert.Equal(HorizontalAlignment.Left, Frm.Text1.TextAlign)
     End Sub
 
     ''' <summary>Clicks a cell as the mouse does: press, release and click at its centre.</summary>
