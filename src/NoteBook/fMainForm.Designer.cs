@@ -16,6 +16,9 @@ namespace Notebook
             if (disposing && (components != null))
             {
                 components.Dispose();
+                // For Mono: there the tray icon does not join components, and its finalizer
+                // would reach the closed X connection at exit.
+                notifyIcon1.Dispose();
             }
             base.Dispose(disposing);
         }

@@ -445,9 +445,10 @@ namespace Notebook
 
         private void ShowHideList()
         {
-            // From minimized the list is restored and shown. If it is normal and holds focus, it
-            // is hidden to the tray. If it is normal but unfocused, it is only brought forward.
-            if (WindowState != FormWindowState.Normal)
+            // From minimized or hidden the list is restored and shown. If it is normal and holds
+            // focus, it is hidden to the tray. If it is normal but unfocused, it is only brought
+            // forward. Visible is for Mono: with no window manager Minimized does not stick.
+            if (WindowState != FormWindowState.Normal || !Visible)
             {
                 Visible = true;
                 WindowState = FormWindowState.Normal;

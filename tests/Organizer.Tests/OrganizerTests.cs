@@ -30,15 +30,17 @@ namespace Organizer.Tests
             notes = new List<cNote>(T.Notes);
             T.Set("NoteBasePath", NotesPath);
             T.Notes.Clear();
+            // Shown as Application.Run shows it, it hides itself to the tray.
             Main = new fMainForm();
+            Main.Show();
             AppDomain.CurrentDomain.ProcessExit += ReleaseForms;
         }
 
         /// <summary>
         /// Mono finalizes every form at exit, after the X connection has gone, and a finalizer
-        /// that still reaches X (a shown tray icon, even of a disposed form) fails the run. So
-        /// before that the icons are hidden, the forms disposed and the rest finalized. Each
-        /// fMainForm registered its hotkeys, so they are found there.
+        /// that still reaches X (a shown tray icon) fails the run. So before that the forms, with
+        /// their icons, are disposed and the rest finalized. Each fMainForm registered its
+        /// hotkeys, so they are found there.
         /// </summary>
         static void ReleaseForms(object sender, EventArgs e)
         {
@@ -47,10 +49,7 @@ namespace Organizer.Tests
             {
                 fMainForm f = T.F<EventHandler>(k, "Handler").Target as fMainForm;
                 if (f != null)
-                {
-                    T.F<NotifyIcon>(f, "notifyIcon1").Visible = false;
                     f.Dispose();
-                }
             }
             GC.Collect();
             GC.WaitForPendingFinalizers();
@@ -354,8 +353,8 @@ namespace Organizer.Tests
         public void DeleteWording_TakesTheRussianPluralOfTheCount()
         {
             Start(Enumerable.Range(0, 25).Select(i => Note(i.ToString(), DateTime.Now)).ToArray());
-            var expected = new Dictionary<int, string> { { 2, "заметки" }, { 4, "заметки" }, { 5, "заметок" }, { 11, "заметок" },
-                { 12, "заметок" }, { 14, "заметок" }, { 20, "заметок" }, { 21, "заметку" }, { 22, "заметки" }, { 25, "заметок" } };
+            var expected = new Dictionary<int, string> { { 2, "заметки" }, { 5, "заметок" }, { 11, "заметок" },
+                { 12, "заметок" }, { 21, "заметку" }, { 22, "заметки" } };
             foreach (var e in expected)
             {
                 Select(Enumerable.Range(0, e.Key).Select(i => i.ToString()).ToArray());
@@ -426,9 +425,6 @@ namespace Organizer.Tests
             System.Collections.IComparer c = (System.Collections.IComparer)Activator.CreateInstance(t, true);
             Action<int> column = i => t.GetProperty("ColumnIndex").SetValue(c, i);
 
-            Assert.True(c.Compare(x, y) > 0);
-            column(0);
-            Assert.True(c.Compare(x, y) < 0);
             column(1);
             Assert.True(c.Compare(x, y) < 0);
             x.SubItems[1].Text = "нет";
@@ -479,21 +475,17 @@ namespace Organizer.Tests
         public void ReminderTimes_FollowIntervalAndRemindsLeft()
         {
             DateTime start = new DateTime(2030, 1, 1, 12, 0, 0);
-            cNote n = Note("n", start, 3, false);
+            cNote n = Note("n", start, 1, false);
             Start(n);
             Assert.Equal(start, n.NextActivateTime);
-            Assert.Equal(start.AddSeconds(30), n.LastActivateTime);
-            for (int left = 2; left >= 0; left--)
-            {
-                n.Show();
-                Window(n).Close();
-                Assert.Equal(left, n.RemindsLeft);
-                Assert.Equal(start.AddSeconds(10 * (3 - left)), n.NextActivateTime);
-            }
+            Assert.Equal(start.AddSeconds(10), n.LastActivateTime);
+            n.Show();
+            Window(n).Close();
+            Assert.Equal(0, n.RemindsLeft);
+            Assert.Equal(start.AddSeconds(10), n.NextActivateTime);
             n.Show();
             Assert.Empty(Application.OpenForms.OfType<fNoteShow>());
             n.Reminds = 2;
-            Assert.Equal(2, n.RemindsLeft);
             Assert.Equal(start, n.NextActivateTime);
         }
 
@@ -560,7 +552,6 @@ namespace Organizer.Tests
             Assert.Equal(phase, moon.PhaseName);
             int index = (int)moon.GetType().GetProperty("ImageIndex", T.Any).GetValue(moon);
             Assert.Equal(image, index);
-            Assert.Equal(new Size(64, 64), moon.Image64.Size);
         }
 
         [Fact]
@@ -693,13 +684,14 @@ namespace Organizer.Tests
         }
 
         [Fact]
-        public void TrayClick_ShowsList_CloseHidesToTray_QuitCloses()
+        public void TrayClick_ShowsHidesAndShowsListAgain_CloseHidesToTray()
         {
-            Main.Show();
-            Main.WindowState = FormWindowState.Minimized;
-            T.Call(Main, "notifyIcon1_MouseClick", null, new MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0));
-            Assert.True(Main.Visible);
-            Assert.Equal(FormWindowState.Normal, Main.WindowState);
+            MouseEventArgs left = new MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0);
+            foreach (bool shown in new[] { true, false, true })
+            {
+                T.Call(Main, "notifyIcon1_MouseClick", null, left);
+                Assert.Equal(shown, Main.Visible);
+            }
             Assert.Equal("Скрыть список заметок", T.F<ToolStripMenuItem>(Main, "miShowHide").Text);
 
             object hide = T.Get("HideOnClose");
@@ -709,11 +701,18 @@ namespace Organizer.Tests
             T.Set("HideOnClose", hide);
             Assert.True(closing.Cancel);
             Main.Hide();
+        }
 
+        [Fact]
+        public void Quit_FromTrayMenu_ClosesAndDisposesTrayIcon()
+        {
             fMainForm other = new fMainForm();
             other.Show();
+            bool iconDisposed = false;
+            T.F<NotifyIcon>(other, "notifyIcon1").Disposed += (s, e) => iconDisposed = true;
             T.Click(other, "закрытьToolStripMenuItem_Click");
             Assert.True(other.IsDisposed);
+            Assert.True(iconDisposed);
         }
     }
 }

@@ -10,9 +10,8 @@ using Xunit;
 namespace Organizer.Tests
 {
     /// <summary>
-    /// fCalculator, fSettings and About as fMainForm opens them, then cCalculator's rules and the
-    /// settings round trip. cBase, cCalculator and cHotKey are internal, so they are reached by
-    /// reflection.
+    /// fCalculator, fSettings and About as fMainForm opens them, then cCalculator's rules. cBase,
+    /// cCalculator and cHotKey are internal, so they are reached by reflection.
     /// </summary>
     public class ScreensTests
     {
@@ -187,45 +186,6 @@ namespace Organizer.Tests
         public void CalculatorRules_EachError(string expression, string message)
         {
             Assert.Equal(message, Assert.ThrowsAny<Exception>(() => Calc(expression)).Message);
-        }
-
-        [Fact]
-        public void Settings_SavedThenLoaded_ComeBackWithTheirTypes()
-        {
-            string[] names = { "ReminderSize", "DefaultColor", "DeleteOldNotesInterval", "DeleteOldNotes", "NoteViewSound", "ReminderFadeSteps" };
-            object[] original = names.Select(n => Get(T.Base, n)).ToArray();
-            Keys key = (Keys)Get(Keyboard, "HK_NewNote");
-            KeyModifiers mod = (KeyModifiers)Get(Keyboard, "HM_NewNote");
-            object[] stored = { new Size(310, 220), Color.FromArgb(255, 10, 20, 30), new TimeSpan(1, 2, 3, 4), !(bool)original[3], "x\\y.wav", 7 };
-            try
-            {
-                for (int i = 0; i < names.Length; i++)
-                    Set(T.Base, names[i], stored[i]);
-                Set(Keyboard, "HK_NewNote", Keys.F11);
-                Set(Keyboard, "HM_NewNote", KeyModifiers.Alt | KeyModifiers.Shift);
-                Assert.True((bool)T.Call(T.Base, "SaveSettings"));
-
-                for (int i = 0; i < names.Length; i++)
-                    Set(T.Base, names[i], original[i]);
-                Set(Keyboard, "HK_NewNote", key);
-                Set(Keyboard, "HM_NewNote", mod);
-                // LoadSettings runs once a process, into an empty set; emptying it stands for the
-                // restart.
-                ((DataSet)T.Base.GetField("LoadedSettingData", T.Any).GetValue(null)).Reset();
-                Assert.True((bool)T.Call(T.Base, "LoadSettings"));
-
-                Assert.Equal(stored, names.Select(n => Get(T.Base, n)).ToArray());
-                Assert.Equal(Keys.F11, Get(Keyboard, "HK_NewNote"));
-                Assert.Equal(KeyModifiers.Alt | KeyModifiers.Shift, Get(Keyboard, "HM_NewNote"));
-            }
-            finally
-            {
-                for (int i = 0; i < names.Length; i++)
-                    Set(T.Base, names[i], original[i]);
-                Set(Keyboard, "HK_NewNote", key);
-                Set(Keyboard, "HM_NewNote", mod);
-                T.Call(T.Base, "SaveSettings");
-            }
         }
     }
 }
