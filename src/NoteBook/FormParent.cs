@@ -202,7 +202,13 @@ namespace NoteBook {
 		/// child created here is a FormRecord.
 		/// </summary>
 		private void menuSave_Click(object sender, System.EventArgs e)  {
-			(ActiveMdiChild as FormRecord).RecordSave();
+			FormRecord form = ActiveMdiChild as FormRecord;
+			// A record never saved goes through Save As, as its own Save button sends it.
+			if(form.Filename == String.Empty) {
+				form.RecordSaveAs();
+			} else {
+				form.RecordSave();
+			}
 		}
 
 		private void menuSaveAs_Click(object sender, System.EventArgs e) {
@@ -225,6 +231,8 @@ namespace NoteBook {
 
 		private void FormParent_Closing(object sender, System.ComponentModel.CancelEventArgs e) {
 			Exit();
+			// No keeps the window open.
+			e.Cancel = !exiting;
 		}
 
 		private void FormParent_Load(object sender, System.EventArgs e) {

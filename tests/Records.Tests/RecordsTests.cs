@@ -32,10 +32,16 @@ public class RecordsTests : IDisposable {
 		return (T)form.Controls.Find(name, true)[0];
 	}
 
+	static MenuItem Item(Form form, string name) {
+		return (MenuItem)form.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic).GetValue(form);
+	}
+
 	Timer answering;
 	int prompts;
 
-	/// <summary>Answers each modal window (message box or dialog) in turn with the next result; the last one repeats.</summary>
+	/// <summary>Answers each modal window (message box or dialog) in turn with the next result; the last one repeats.
+	/// Mono's file dialog is a form whose editable combo box takes the name: OK types the test's file there and presses Save or Open,
+	/// after its Personal button (the dialog may start in a missing ~/Desktop, where it refuses every name).</summary>
 	void Answer(params DialogResult[] results) {
 		Form answered = null;
 		answering = new Timer { Interval = 100 };
@@ -43,7 +49,19 @@ public class RecordsTests : IDisposable {
 			foreach (Form open in Application.OpenForms) {
 				if (open.Modal && open != answered) {
 					answered = open;
-					open.DialogResult = results[Math.Min(prompts++, results.Length - 1)];
+					DialogResult result = results[Math.Min(prompts++, results.Length - 1)];
+					foreach (Control box in open.Controls) {
+						if (result == DialogResult.OK && box is ComboBox && ((ComboBox)box).DropDownStyle == ComboBoxStyle.DropDown) {
+							foreach (Control panel in open.Controls)
+								foreach (Control personal in panel.Controls)
+									if (personal.Text == "Personal")
+										typeof(Control).GetMethod("OnClick", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(personal, new object[] { EventArgs.Empty });
+							box.Text = file;
+							((Button)open.AcceptButton).PerformClick();
+							return;
+						}
+					}
+					open.DialogResult = result;
 					return;
 				}
 			}
@@ -56,17 +74,9 @@ public class RecordsTests : IDisposable {
 		return (FormRecord)parent.MdiChildren[parent.MdiChildren.Length - 1];
 	}
 
-	FormRecord Open(string path) {
-		using (Stream stream = File.OpenRead(path)) {
-			BinaryFormatter formatter = new BinaryFormatter();
-			formatter.Binder = (SerializationBinder)Activator.CreateInstance(typeof(FormRecord).Assembly.GetType("NoteBook.NotebookRecordBinder"));
-			FormRecord form = new FormRecord();
-			form.MdiParent = parent;
-			form.SetRecord((NotebookRecord)formatter.Deserialize(stream));
-			form.Filename = path;
-			form.Show();
-			return form;
-		}
+	FormRecord Open() {
+		Invoke(parent, "menuOpen_Click", parent, EventArgs.Empty);
+		return (FormRecord)parent.MdiChildren[parent.MdiChildren.Length - 1];
 	}
 
 	[Fact]
@@ -74,7 +84,19 @@ public class RecordsTests : IDisposable {
 		FormRecord form = NewRecord();
 		Assert.Equal("Noname Record", form.Text);
 		Assert.Same(parent, form.MdiParent);
-		Assert.Equal(String.Empty, form.Filename);
+		Assert.Same(form, parent.ActiveMdiChild);
+		Assert.True(Item(parent, "menuSave").Enabled);
+		Assert.True(Item(parent, "menuSaveAs").Enabled);
+	}
+
+	[Fact]
+	public void MenuSaveSendsNewRecordThroughSaveAs() {
+		FormRecord form = NewRecord();
+		Answer(DialogResult.OK);
+		Invoke(parent, "menuSave_Click", parent, EventArgs.Empty);
+		Assert.Equal(1, prompts);
+		Assert.Equal(file, form.Filename);
+		Assert.True(File.Exists(file));
 	}
 
 	[Fact]
@@ -89,7 +111,8 @@ public class RecordsTests : IDisposable {
 		form.RecordSave();
 		Assert.EndsWith(Path.GetFileName(file), form.Text);
 
-		FormRecord opened = Open(file);
+		Answer(DialogResult.OK);
+		FormRecord opened = Open();
 		Assert.Equal("Покупки", Find<TextBox>(opened, "txtCaption").Text);
 		Assert.Equal(new DateTime(2024, 3, 15), Find<DateTimePicker>(opened, "dateRecord").Value.Date);
 		Assert.Equal("хлеб, молоко", Find<RichTextBox>(opened, "richTextBox").Text);
@@ -99,7 +122,8 @@ public class RecordsTests : IDisposable {
 
 		Find<TextBox>(opened, "txtCaption").Text = "Покупки на завтра";
 		Invoke(opened, "btnSave_Click", opened, EventArgs.Empty);
-		Assert.Equal("Покупки на завтра", Find<TextBox>(Open(file), "txtCaption").Text);
+		Assert.Equal("Покупки на завтра", Find<TextBox>(Open(), "txtCaption").Text);
+		Assert.Equal(2, prompts);
 	}
 
 	[Fact]
@@ -159,6 +183,16 @@ public class RecordsTests : IDisposable {
 		Application.DoEvents(); // takes the quit message that Application.Exit posts
 		Assert.False(parent.Visible);
 		Assert.Equal(2, prompts);
+	}
 
+	[Fact]
+	public void ClosingWindowKeepsItOnNoAndEndsOnYesAskingOnce() {
+		Answer(DialogResult.No, DialogResult.Yes, DialogResult.No);
+		parent.Close();
+		Assert.True(parent.Visible);
+		parent.Close();
+		Application.DoEvents(); // takes the quit message that Application.Exit posts
+		Assert.False(parent.Visible);
+		Assert.Equal(2, prompts);
 	}
 }
