@@ -36,9 +36,8 @@ Module CodeModule
     End Function
 
     Public Function OpenEncryptedFile(path As String) As DataObject
-        Dim fileStream As New FileStream(path, FileMode.Open)
-
         If File.Exists(path) Then
+            Dim fileStream As New FileStream(path, FileMode.Open)
             Try
                 Dim formatter As New BinaryFormatter
                 formatter.Binder = New DataObjectBinder()

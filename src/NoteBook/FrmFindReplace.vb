@@ -78,14 +78,15 @@ Public Class FrmFindReplace
     Private Sub btReplaceAgain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btReplaceAgain.Click
         Try
             position = InStr(position + 1, FrmMain.Text1.Text, txtFind.Text, CompareMethod.Text)
-            While position > 0
+            ' An empty search word matches everywhere without moving on, so it replaces nothing.
+            While position > 0 AndAlso txtFind.Text <> ""
                 FrmMain.Text1.SelectionStart = position - 1
                 FrmMain.Text1.SelectionLength = Len(txtFind.Text)
                 FrmMain.Text1.SelectedText = txtReplace.Text
                 ' Resumes right after the inserted text, so a replacement that contains the search
                 ' word is not matched again. A match at 5 with a 3-character replacement resumes
-                ' at 8. This search is case-sensitive.
-                position = InStr(position + Len(txtReplace.Text), FrmMain.Text1.Text, txtFind.Text, CompareMethod.Binary)
+                ' at 8. Like the first search, this one ignores case.
+                position = InStr(position + Len(txtReplace.Text), FrmMain.Text1.Text, txtFind.Text, CompareMethod.Text)
             End While
             Me.Hide()
             MsgBox("Replacing done successfully.", vbInformation, "Strings Replaced.")
@@ -129,10 +130,9 @@ Public Class FrmFindReplace
 
     Private Sub FrmFindReplace_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
-            ' HWND_TOPMOST keeps this dialog above the editor. X and Y are half of each edge plus
-            ' size, e.g. Left 100 and Width 800 give X 450. The window is sized to 447 by 160
-            ' pixels.
-            SetWindowPos(Me.Handle, New IntPtr(HWND_TOPMOST), ((FrmMain.Left + FrmMain.Width) / 2), ((FrmMain.Top + FrmMain.Height) / 2), 447, 160, SWP_SHOWWINDOW)
+            ' HWND_TOPMOST keeps this dialog above the editor. X and Y are the editor's centre,
+            ' e.g. Left 100 and Width 800 give X 500. The window is sized to 447 by 160 pixels.
+            SetWindowPos(Me.Handle, New IntPtr(HWND_TOPMOST), (FrmMain.Left + FrmMain.Width / 2), (FrmMain.Top + FrmMain.Height / 2), 447, 160, SWP_SHOWWINDOW)
         Catch ex As Exception
             LogError(ex)
             MsgBox("An interior error has occurred. Sorry for the inconvenience.", vbCritical, "Error")

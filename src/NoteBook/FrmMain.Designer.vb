@@ -176,7 +176,7 @@ Partial Class FrmMain
         'SelAll
         '
         Me.SelAll.Name = "SelAll"
-        Me.SelAll.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S), System.Windows.Forms.Keys)
+        Me.SelAll.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.A), System.Windows.Forms.Keys)
         Me.SelAll.Size = New System.Drawing.Size(162, 22)
         Me.SelAll.Text = "Select All"
         '

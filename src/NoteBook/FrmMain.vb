@@ -23,11 +23,14 @@ Public Class FrmMain
             DRes = OpenFileDlg.ShowDialog()
             If (DRes = Windows.Forms.DialogResult.OK) Then
                 Text1.Text = Nothing
+                ' The box no longer holds the previous document, so its path and title go with it.
+                StrPath = String.Empty
+                Me.Text = "Document Untitled - Notebook"
                 ' Mid is 1-based, so starting at Len - 3 takes the last four characters, e.g.
                 ' "a.PPTF" has length 6, so characters 3 to 6 give "PPTF".
-                If (Mid(OpenFileDlg.FileName, Len(OpenFileDlg.FileName) - 3, 4) = "PPTF") Then
+                If (UCase(Mid(OpenFileDlg.FileName, Len(OpenFileDlg.FileName) - 3, 4)) = "PPTF") Then
                     ' The file is read before the password dialog, and decryption runs only on OK.
-                    ' On cancel the box stays cleared and the previous path and title are kept.
+                    ' On cancel the box stays cleared and untitled.
                     FileData = CodeModule.OpenEncryptedFile(OpenFileDlg.FileName)
                     Dim DResult As DialogResult
                     DResult = FrmEntPass.ShowDialog()
@@ -85,7 +88,7 @@ Public Class FrmMain
             If (StrFile <> "") Then
                 ' The extension chooses the format. FileData must already exist here, which
                 ' StartNew and opening an encrypted file both provide.
-                If (Mid(StrFile, Len(StrFile) - 3, 4) = "PPTF") Then
+                If (UCase(Mid(StrFile, Len(StrFile) - 3, 4)) = "PPTF") Then
                     FileData.Data = Text1.Text
                     FileData.IsProtected = True
                     FileData.EncryptData()

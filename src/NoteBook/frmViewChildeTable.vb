@@ -17,7 +17,7 @@ Public Class frmViewChildeTable
         Dim selectRow As DataGridViewRow
         selectRow = dgvChild.Rows(e.RowIndex)
         Dim str As String
-        str = dgvChild.CurrentRow.Cells(0).Value.ToString
+        str = selectRow.Cells(0).Value.ToString
         ' Filler rows carry " " in column 0, which is how they are told apart from real entries.
         If str Is " " Then
             tbMessage.Text = "No Data Here"

@@ -15,7 +15,7 @@ Public Class frmViewParentTable
         Dim selectRow As DataGridViewRow
         selectRow = dgvParent.Rows(e.RowIndex)
         Dim str As String
-        str = dgvParent.CurrentRow.Cells(0).Value.ToString
+        str = selectRow.Cells(0).Value.ToString
         ' Blank filler rows hold " " in column 0 and carry no month or year to pass on.
         If str Is " " Then
             tbMessage.Text = "No Data Here"

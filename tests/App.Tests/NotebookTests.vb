@@ -155,7 +155,8 @@ Public Class NotebookTests
 
     <Fact>
     Public Sub PptfReopensOnlyWithItsPassword()
-        Dim file As String = Path.Combine(Dir, "x.PPTF")
+        ' The extension is told in any case.
+        Dim file As String = Path.Combine(Dir, "x.pptf")
         Frm.Text1.Text = "secret note"
         SaveAs(file)
         Frm.NewFile.PerformClick()
@@ -168,7 +169,15 @@ Public Class NotebookTests
         Frm.Open.PerformClick()
         Assert.Equal("secret note", Frm.Text1.Text)
         Assert.Equal(file & " - Notebook", Frm.Text)
-        Assert.Equal({"Save", "Open", "Enter Password", "Wrong Password", "Enter Password", "Save", "Open", "Enter Password"}, Seen)
+        ' A cancelled password empties the box and drops the open file's path, so Save asks for a new one.
+        Answer(PickFile(file), Reply(DialogResult.Cancel), Reply(DialogResult.Cancel))
+        Frm.Open.PerformClick()
+        Frm.Save.PerformClick()
+        Assert.Equal("Document Untitled - Notebook", Frm.Text)
+        Dim saved As DataObject = OpenEncryptedFile(file)
+        saved.DecryptData()
+        Assert.Equal("secret note", saved.Data)
+        Assert.Equal({"Save", "Open", "Enter Password", "Wrong Password", "Enter Password", "Save", "Open", "Enter Password", "Open", "Enter Password", "Save"}, Seen)
     End Sub
 
     <Fact>
@@ -185,6 +194,7 @@ Public Class NotebookTests
         Dim saved As DataObject = OpenEncryptedFile(file)
         Assert.False(saved.PasswordMatched("12345"))
         Assert.True(saved.PasswordMatched("s3cret"))
+        Assert.Null(OpenEncryptedFile(Path.Combine(Dir, "missing.PPTF")))
         Assert.Equal({"Change Password", "Wrong Password", "Change Password", "Change Password", "Save"}, Seen)
     End Sub
 
@@ -291,7 +301,9 @@ Public Class NotebookTests
     <Fact>
     Public Sub SelectAllCutCopyAndPaste()
         Frm.Text1.Text = "one two"
-        Frm.SelAll.PerformClick()
+        ' Select All's own shortcut reaches it through the menu.
+        Dim processCmdKey As MethodInfo = GetType(Form).GetMethod("ProcessCmdKey", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Assert.True(processCmdKey.Invoke(Frm, {Message.Create(Frm.Text1.Handle, &H100, IntPtr.Zero, IntPtr.Zero), Keys.Control Or Keys.A}))
         Assert.Equal(7, Frm.Text1.SelectionLength)
         Assert.True(Frm.Cut.Enabled And Frm.Copy.Enabled)
         Frm.Copy.PerformClick()
@@ -329,15 +341,21 @@ Public Class NotebookTests
         dlg.txtReplace.Text = "y"
         dlg.btReplace.PerformClick()
         Assert.Equal("heylo", Frm.Text1.Text)
-        ' Replace Again resumes after what it inserted.
-        Frm.Text1.Text = "lol"
+        ' Replace Again resumes after what it inserted, and ignores case throughout.
+        Frm.Text1.Text = "loL"
         dlg.txtReplace.Text = "ll"
+        Answer(Reply(DialogResult.OK))
+        dlg.btReplaceAgain.PerformClick()
+        Assert.Equal("lloll", Frm.Text1.Text)
+        ' An empty search word replaces nothing.
+        dlg.txtFind.Text = ""
+        dlg.txtReplace.Text = ""
         Answer(Reply(DialogResult.OK))
         dlg.btReplaceAgain.PerformClick()
         Assert.Equal("lloll", Frm.Text1.Text)
         dlg.btClose.PerformClick()
         Assert.True(dlg.IsDisposed)
-        Assert.Equal({"Word not found.", "Strings Replaced."}, Seen)
+        Assert.Equal({"Word not found.", "Strings Replaced.", "Strings Replaced."}, Seen)
     End Sub
 
     <Fact>
@@ -375,7 +393,8 @@ Public Class NotebookTests
         Next
     End Sub
 
-    Shared Function HeaderClick(row As Integer, column As Integer) As DataGridViewCellMouseEventArgs
+    ''' <summary>A click handed straight to a grid's handler: the grid's current row stays, as on a right click.</summary>
+    Shared Function HandlerClick(row As Integer, column As Integer) As DataGridViewCellMouseEventArgs
         Return New DataGridViewCellMouseEventArgs(column, row, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
     End Function
 
@@ -403,6 +422,9 @@ Public Class NotebookTests
         Dim months As frmViewParentTable = My.MyProject.Forms.frmViewParentTable
         months.Show()
         Assert.Equal(2 + 14, months.dgvParent.RowCount)
+        ' A filler row is told by its own cells, not by the current row, which is still May's.
+        months.dgvParent_CellMouseClick(months.dgvParent, HandlerClick(3, 0))
+        Assert.Equal("No Data Here", months.tbMessage.Text)
         Click(months.dgvParent, 1, 1)
         Application.DoEvents()
         Assert.True(months.IsDisposed)
@@ -411,6 +433,8 @@ Public Class NotebookTests
         Assert.True(entries.Visible)
         Assert.Equal(2 + 17, entries.dgvChild.RowCount)
         Assert.Equal("Books", entries.dgvChild.Rows(1).Cells(2).Value)
+        entries.dgvChild_CellMouseClick(entries.dgvChild, HandlerClick(5, 0))
+        Assert.Equal("No Data Here", entries.tbMessage.Text)
         Click(entries.dgvChild, 1, 2)
         Dim entry As frmDetailView = My.MyProject.Forms.frmDetailView
         Assert.True(entry.Visible)
@@ -425,7 +449,7 @@ Public Class NotebookTests
         Dim months As frmViewParentTable = My.MyProject.Forms.frmViewParentTable
         months.Show()
         Assert.Equal(14, months.dgvParent.RowCount)
-        months.dgvParent_CellMouseClick(months.dgvParent, HeaderClick(-1, 1))
+        months.dgvParent_CellMouseClick(months.dgvParent, HandlerClick(-1, 1))
         Assert.Equal("No Clicking Here", months.tbMessage.Text)
         Click(months.dgvParent, 3, 0)
         Assert.Equal("No Data Here", months.tbMessage.Text)
@@ -435,7 +459,7 @@ Public Class NotebookTests
         Dim entries As frmViewChildeTable = My.MyProject.Forms.frmViewChildeTable
         entries.Show()
         Assert.Equal(17, entries.dgvChild.RowCount)
-        entries.dgvChild_CellMouseClick(entries.dgvChild, HeaderClick(0, -1))
+        entries.dgvChild_CellMouseClick(entries.dgvChild, HandlerClick(0, -1))
         Assert.Equal("No Clicking Here", entries.tbMessage.Text)
         Click(entries.dgvChild, 5, 1)
         Assert.Equal("No Data Here", entries.tbMessage.Text)
