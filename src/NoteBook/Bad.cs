@@ -1,15 +1,17 @@
 namespace NoteBook {
 	public class Bad {
+		private Bad _bad;
+
 		public Bad() {
-			bad.bad = this;
+			bad = this;
 		}
 
 		public Bad bad {
 			get {
-				return bad;
+				return _bad;
 			}
 			set {
-				bad = value;
+				_bad = value;
 			}
 		}
 	}

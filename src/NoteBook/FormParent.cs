@@ -171,8 +171,9 @@ namespace NoteBook {
 			openFileDlg.Filter = "Notebook record files (*.ntr)|*.ntr";
 			
 			if( openFileDlg.ShowDialog() == DialogResult.OK ) {
+				Stream openStream = null;
 				try {
-						Stream openStream = File.OpenRead(openFileDlg.FileName);
+						openStream = File.OpenRead(openFileDlg.FileName);
 						BinaryFormatter binaryFormatter = new BinaryFormatter();
 						// The binder limits which types the file can create to the record types.
 						binaryFormatter.Binder = new NotebookRecordBinder();
@@ -184,10 +185,12 @@ namespace NoteBook {
 						// Setting Filename also sets the window title to the file's name.
 						form.Filename = openFileDlg.FileName;
 						form.Show();
-						openStream.Close();
-					} catch (ApplicationException) {
+					} catch (Exception) {
+						// A damaged or unreadable file gives the message and opens nothing.
 						MessageBox.Show("File open error...", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error);
-						throw new Exception("Error, programmer was to lazy, to handle it");
+					} finally {
+						if(openStream != null)
+							openStream.Close();
 					}
 				
 			}

@@ -328,7 +328,8 @@ namespace NoteBook {
 			} else {
 				RecordSave();
 			}
-			btnDelete.Enabled = true;
+			// A cancelled Save As leaves no file to delete.
+			btnDelete.Enabled = _filename != String.Empty;
 		}
 
 		/// <summary>
@@ -424,11 +425,6 @@ namespace NoteBook {
 		}
 
 		private void dateRecord_ValueChanged(object sender, System.EventArgs e) {
-			if ((dateRecord.Value.Day == 29) && (dateRecord.Value.Month==2))
-				throw new Exception("29 Febrary exception");
-
-			if(dateRecord.Value.Year<2000) 
-				throw new Exception("Y2K Exception");
 		}
 	}// end of FormRecord
 }// end of namespace 

@@ -87,6 +87,7 @@ public class RecordsTests : IDisposable {
 		Assert.Same(form, parent.ActiveMdiChild);
 		Assert.True(Item(parent, "menuSave").Enabled);
 		Assert.True(Item(parent, "menuSaveAs").Enabled);
+		Find<DateTimePicker>(form, "dateRecord").Value = new DateTime(1999, 12, 31);
 	}
 
 	[Fact]
@@ -103,7 +104,7 @@ public class RecordsTests : IDisposable {
 	public void SavedRecordOpensWithEveryField() {
 		FormRecord form = NewRecord();
 		Find<TextBox>(form, "txtCaption").Text = "Покупки";
-		Find<DateTimePicker>(form, "dateRecord").Value = new DateTime(2024, 3, 15);
+		Find<DateTimePicker>(form, "dateRecord").Value = new DateTime(2024, 2, 29);
 		Find<RichTextBox>(form, "richTextBox").Text = "хлеб, молоко";
 		Find<TrackBar>(form, "trPriority").Value = 75;
 		Find<Panel>(form, "pnlTop").BackColor = System.Drawing.Color.FromArgb(255, 10, 20, 30);
@@ -114,7 +115,7 @@ public class RecordsTests : IDisposable {
 		Answer(DialogResult.OK);
 		FormRecord opened = Open();
 		Assert.Equal("Покупки", Find<TextBox>(opened, "txtCaption").Text);
-		Assert.Equal(new DateTime(2024, 3, 15), Find<DateTimePicker>(opened, "dateRecord").Value.Date);
+		Assert.Equal(new DateTime(2024, 2, 29), Find<DateTimePicker>(opened, "dateRecord").Value.Date);
 		Assert.Equal("хлеб, молоко", Find<RichTextBox>(opened, "richTextBox").Text);
 		Assert.Equal(75, Find<TrackBar>(opened, "trPriority").Value);
 		Assert.Equal(1, Find<ComboBox>(opened, "cbPriority").SelectedIndex);
@@ -124,6 +125,21 @@ public class RecordsTests : IDisposable {
 		Invoke(opened, "btnSave_Click", opened, EventArgs.Empty);
 		Assert.Equal("Покупки на завтра", Find<TextBox>(Open(), "txtCaption").Text);
 		Assert.Equal(2, prompts);
+	}
+
+	[Fact]
+	public void DamagedFileGivesTheOpenErrorAndOpensNothing() {
+		File.WriteAllText(file, "not a record");
+		Answer(DialogResult.OK);
+		Invoke(parent, "menuOpen_Click", parent, EventArgs.Empty);
+		Assert.Equal(2, prompts);
+		Assert.DoesNotContain(parent.MdiChildren, child => child.Visible);
+	}
+
+	[Fact]
+	public void BadHoldsItself() {
+		Bad bad = new Bad();
+		Assert.Same(bad, bad.bad);
 	}
 
 	[Fact]
