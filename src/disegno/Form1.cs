@@ -283,14 +283,19 @@ namespace disegno
 					}
 					else
 					{
-						// With no existing file behind the text, Yes opens Save As. The box is
-						// cleared only on No, and Cancel leaves text and path untouched.
+						// With no existing file behind the text, Yes opens Save As and clears the
+						// box once it is saved. No clears it at once, and Cancel leaves text and
+						// path untouched.
 						DialogResult uscita = MessageBox.Show("Salvare le modifiche?",
 							"Notebook", MessageBoxButtons.YesNoCancel,
 							MessageBoxIcon.Warning);
 						if (uscita == DialogResult.Yes)
 						{
-							saveFileDialog1.ShowDialog();
+							if (saveFileDialog1.ShowDialog() == DialogResult.OK)
+							{
+								textBox1.Text = "";
+								percorso = "";
+							}
 						}
 						if (uscita == DialogResult.No)
 						{
@@ -359,7 +364,9 @@ namespace disegno
 							"Notebook", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning);
 						if (uscita == DialogResult.Yes)
 						{
-							saveFileDialog1.ShowDialog();
+							// Once the text is saved, the file to open is chosen.
+							if (saveFileDialog1.ShowDialog() == DialogResult.OK)
+								openFileDialog1.ShowDialog();
 						}
 						if (uscita == DialogResult.No)
 						{
@@ -390,14 +397,14 @@ namespace disegno
 			try
 			{
 				string nomefile0=openFileDialog1.FileName;
-				// The path is stored before reading, so a later Save writes back to this file even
-				// if the read fails.
-				percorso=nomefile0;
 				System.IO.FileStream file = new System.IO.FileStream(nomefile0, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Read);
 				System.IO.StreamReader stream = new System.IO.StreamReader(file);
 				textBox1.Text = stream.ReadToEnd();
 				stream.Close();
 				file.Close();
+				// The path is stored only once the file is read, so a failed read leaves no file
+				// for Save to write over.
+				percorso=nomefile0;
 			}
 			catch(Exception a)
 			{
@@ -482,7 +489,12 @@ namespace disegno
 							MessageBoxIcon.Warning);
 						if (uscita == DialogResult.Yes)
 						{
-							saveFileDialog1.ShowDialog();
+							// The program ends once the text is saved.
+							if (saveFileDialog1.ShowDialog() == DialogResult.OK)
+							{
+								uscendo = true;
+								Application.Exit();
+							}
 						}
 						if (uscita == DialogResult.No)
 						{
@@ -707,10 +719,10 @@ namespace disegno
 
 		private void Form1_FormClosing(object sender, System.Windows.Forms.FormClosingEventArgs e)
 		{
-			// Yes shows Save As and still cancels the close, so the window stays open until it is
-			// closed again. No closes without saving, and Cancel keeps the form open. Esci has
-			// already asked.
-			if(textBox1.Text != "" && uscendo == false)
+			// Asks only when the box differs from its file, as Esci does. Yes shows Save As and
+			// closes once the text is saved. No closes without saving, and Cancel keeps the form
+			// open. Esci has already asked.
+			if(textBox1.Text != "" && uscendo == false && !(System.IO.File.Exists(percorso) && System.IO.File.ReadAllText(percorso) == textBox1.Text))
 			{
 				DialogResult uscita= MessageBox.Show("Salvare le modifiche?",
 					"Notebook",
@@ -718,8 +730,7 @@ namespace disegno
 					MessageBoxIcon.Warning);
 				if(uscita == DialogResult.Yes)
 				{
-					saveFileDialog1.ShowDialog();
-					e.Cancel = true;
+					e.Cancel = saveFileDialog1.ShowDialog() != DialogResult.OK;
 				}
 				if(uscita == DialogResult.Cancel)
 				{

@@ -147,6 +147,23 @@ public class FileMenu
 		Assert.Equal("riga 1\r\nriga 2", ui.Text);
 	});
 
+	// Mono refuses a second handle on a file that one holds unshared, so the read fails.
+	[Fact]
+	public void Apri_AFileThatCannotBeReadIsNotSavedOver() => Ui.Run(ui =>
+	{
+		var p = ui.Temp("uno");
+		using (File.Open(p, FileMode.Open, FileAccess.ReadWrite, FileShare.None))
+		{
+			ui.Answer(Ui.Press("Open"), Ui.Press("OK"));
+			ui.F.openFileDialog1.FileName = p;
+			ui.Menu("File", "Apri...");
+		}
+		ui.Text = "altro";
+		ui.Menu("File", "Salva");
+		Assert.Equal("uno", File.ReadAllText(p));
+		Assert.Equal(new[] { OpenDialog, "MessageBoxForm:Errore", SaveDialog }, ui.Seen);
+	});
+
 	[Fact]
 	public void Salva_RewritesTheOpenFileWhole() => Ui.Run(ui =>
 	{
@@ -258,6 +275,40 @@ public class FileMenu
 		ui.Menu("File", "Nuovo");
 		Assert.Equal("bozza", ui.Text);
 		Assert.Equal(new[] { Prompt, SaveDialog }, ui.Seen);
+		// Once saved, Nuovo goes on to clear the box.
+		var p = ui.Temp();
+		ui.F.saveFileDialog1.FileName = p;
+		ui.Answer(Ui.Press("Yes"), Ui.Press("Save"));
+		ui.Menu("File", "Nuovo");
+		Assert.Equal("", ui.Text);
+		Assert.Equal("bozza", File.ReadAllText(p));
+	});
+
+	[Fact]
+	public void UnsavedChanges_WithNoFileYesSavesThenApriChoosesTheFile() => Ui.Run(ui =>
+	{
+		var p = ui.Temp();
+		var q = ui.Temp("altro file");
+		ui.Text = "bozza";
+		ui.F.saveFileDialog1.FileName = p;
+		ui.F.openFileDialog1.FileName = q;
+		ui.Answer(Ui.Press("Yes"), Ui.Press("Save"), Ui.Press("Open"));
+		ui.Menu("File", "Apri...");
+		Assert.Equal("bozza", File.ReadAllText(p));
+		Assert.Equal("altro file", ui.Text);
+		Assert.Equal(new[] { Prompt, SaveDialog, OpenDialog }, ui.Seen);
+	});
+
+	[Fact]
+	public void Esci_WithNoFileYesSavesAndCloses() => Ui.Run(ui =>
+	{
+		var p = ui.Temp();
+		ui.Text = "bozza";
+		ui.F.saveFileDialog1.FileName = p;
+		ui.Answer(Ui.Press("Yes"), Ui.Press("Save"));
+		ui.Menu("File", "Esci");
+		Assert.Equal("bozza", File.ReadAllText(p));
+		Assert.True(ui.F.IsDisposed);
 	});
 
 	[Fact]
@@ -270,6 +321,28 @@ public class FileMenu
 		ui.F.Close();
 		Assert.True(ui.F.IsDisposed);
 		Assert.Equal(new[] { Prompt }, ui.Seen);
+	});
+
+	[Fact]
+	public void ClosingTheWindow_YesClosesOnceSaved() => Ui.Run(ui =>
+	{
+		var p = ui.Temp();
+		ui.Text = "testo";
+		ui.F.saveFileDialog1.FileName = p;
+		ui.Answer(Ui.Press("Yes"), Ui.Press("Save"));
+		ui.F.Close();
+		Assert.True(ui.F.IsDisposed);
+		Assert.Equal("testo", File.ReadAllText(p));
+		Assert.Equal(new[] { Prompt, SaveDialog }, ui.Seen);
+	});
+
+	[Fact]
+	public void ClosingTheWindow_DoesNotAskWhenTheTextIsSaved() => Ui.Run(ui =>
+	{
+		ui.Open(ui.Temp("salvato"));
+		ui.F.Close();
+		Assert.True(ui.F.IsDisposed);
+		Assert.Equal(new[] { OpenDialog }, ui.Seen);
 	});
 }
 
