@@ -184,7 +184,8 @@ namespace Notebook
 				}
 				if (!value)
 				{
-					Registry.CurrentUser.OpenSubKey("Software\\Microsoft\\Windows\\CurrentVersion\\Run", true).DeleteValue("NoteBook Organizer", false);
+					using (RegistryKey run = Registry.CurrentUser.OpenSubKey("Software\\Microsoft\\Windows\\CurrentVersion\\Run", true))
+						run.DeleteValue("NoteBook Organizer", false);
 				}
 			}
 		}
@@ -239,9 +240,8 @@ namespace Notebook
 		public static void Save( string FilePath )
 		{
 			BinaryFormatter bf = new BinaryFormatter();			
-			FileStream fs = new FileStream(FilePath, FileMode.Create, FileAccess.Write);
-			bf.Serialize(fs, aNotes);
-			fs.Close(); fs.Dispose();	
+			using (FileStream fs = new FileStream(FilePath, FileMode.Create, FileAccess.Write))
+				bf.Serialize(fs, aNotes);
 		}
 		public static void Save()
 		{
@@ -356,7 +356,13 @@ namespace Notebook
 					Registry.SetValue("HKEY_CURRENT_USER\\Software\\Microsoft\\Windows\\CurrentVersion\\Run", "NoteBook Organizer", System.Windows.Forms.Application.ExecutablePath);
 				}
 			}
-			Load();
+			// A notes file that cannot be read is copied aside, as the empty list saved next
+			// would overwrite it.
+			if (!Load() && File.Exists(NoteBasePath))
+			{
+				File.Copy(NoteBasePath, NoteBasePath + ".bak", true);
+				MessageBox.Show("Файл заметок повреждён или недоступен, заметки не загружены.\r\nЕго копия сохранена как " + NoteBasePath + ".bak", "Ошибка открытия файла", MessageBoxButtons.OK, MessageBoxIcon.Error);
+			}
 		}
 	} // cBase
 }//Notebook

@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Globalization;
 
 namespace Notebook
 {
@@ -9,6 +10,12 @@ namespace Notebook
     /// </summary>
     static class cCalculator
     {
+        /// <summary>
+        /// Numbers are read with the comma as decimal separator, '.' being turned into ',' first,
+        /// whatever the system's own culture.
+        /// </summary>
+        static readonly CultureInfo CommaDecimal = new CultureInfo("ru-RU");
+
         /// <summary>
         /// Characters other than digits, separators, brackets and + - * / ^ only end the current
         /// number, so "1 2" yields two operands.
@@ -39,9 +46,12 @@ namespace Notebook
                         RPN.Enqueue(Operand); 
                         if (u_minus) 
                             RPN.Enqueue("±"); 
+                        // opa keeps the previous token so the next '-' can be judged unary or binary.
+                        opa = Operand;
                     }
-                    // opa keeps the previous token so the next '-' can be judged unary or binary.
-                    opa = Operand;
+                    // A negated bracket is negated once its value is known: "±" waits under '('.
+                    else if (u_minus && c == '(')
+                        Operators.Push("±");
                     Operand = "";
                     u_minus = false;
                 }
@@ -66,13 +76,14 @@ namespace Notebook
 
                     // A ')' that empties the stack without meeting '(' has no partner.
                     if (!b_minus) throw new Exception("Несогласованные скобки");
+                    opa = ")";
                 }
 
                 if (IsOperator(c))
                 {
                     // A '-' at the start, after '(' or after another operator negates the next
-                    // number rather than subtracting.
-                    if (c == '-' && (opa == "" || opa == "(" || !IsOperand(opa)))
+                    // number rather than subtracting; after a number or ')' it subtracts.
+                    if (c == '-' && opa != ")" && (opa == "" || opa == "(" || !IsOperand(opa)))
                     {
                         u_minus = true;
                         continue;
@@ -97,6 +108,7 @@ namespace Notebook
                         }
                     }
                     Operators.Push(c.ToString());
+                    opa = c.ToString();
                 }
             }
 
@@ -150,7 +162,7 @@ namespace Notebook
                 // becomes ','; Calculate relies on this to recognise its own results.
                 try
                 {
-                    double d = Convert.ToDouble(c.Replace('.', ','));
+                    double d = Convert.ToDouble(c.Replace('.', ','), CommaDecimal);
                     return true;
                 }
                 catch
@@ -241,7 +253,7 @@ namespace Notebook
             double Op1;
             try
             {
-                Op1 = Convert.ToDouble(Operand1.Replace('.',','));
+                Op1 = Convert.ToDouble(Operand1.Replace('.',','), CommaDecimal);
             }
             catch
             {
@@ -253,7 +265,7 @@ namespace Notebook
             {
                 try
                 {
-                    Op2 = Convert.ToDouble(Operand2.Replace('.', ','));
+                    Op2 = Convert.ToDouble(Operand2.Replace('.', ','), CommaDecimal);
                 }
                 catch
                 {

@@ -575,8 +575,8 @@ namespace Notebook
         {
             // A fresh fSettings is made on each call. The SettingsForm field is used only by
             // toolStripButton2_Click.
-            fSettings SettingsForm= new fSettings();
-            SettingsForm.ShowDialog();
+            using (fSettings SettingsForm= new fSettings())
+                SettingsForm.ShowDialog();
         }
 
         private void tsbPin_Click(object sender, EventArgs e)
@@ -604,12 +604,13 @@ namespace Notebook
         private void miPin_Click(object sender, EventArgs e)
         {
             Pin();
+            SetButtonsOnList();
         }
 
         private void tsbHelp_Click(object sender, EventArgs e)
         {
-            About af = new About();
-            af.ShowDialog();
+            using (About af = new About())
+                af.ShowDialog();
         }
 
         /// <summary>
@@ -729,14 +730,14 @@ namespace Notebook
         {
             // A new calendar dialog is created on each click, separate from the MoonCalendarForm
             // field.
-            fMoonCalendar MoonCalendarForm = new fMoonCalendar();
-            MoonCalendarForm.ShowDialog();
+            using (fMoonCalendar MoonCalendarForm = new fMoonCalendar())
+                MoonCalendarForm.ShowDialog();
         }
 
         private void tsbTimer_Click(object sender, EventArgs e)
         {
-            fTimer TimerForm = new fTimer();
-            TimerForm.ShowDialog();
+            using (fTimer TimerForm = new fTimer())
+                TimerForm.ShowDialog();
         }
     }
 }

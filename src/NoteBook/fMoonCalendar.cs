@@ -36,10 +36,10 @@ namespace Notebook
             while (TotalDays != 0)
             {
                 // mn must hold this day's date before its phase, zodiac and image are read below.
-                mn.Date = StartDate.AddDays(TotalDays);
+                mn.Date = StartDate.AddDays(TotalDays - 1);
 
                 DateItem DI = new DateItem();
-                DI.Date = StartDate.AddDays(TotalDays);
+                DI.Date = StartDate.AddDays(TotalDays - 1);
                 // Days outside the active month take the trailing colours; the rest take day or
                 // weekend colours.
                 if (DI.Date < (new DateTime(mCalendar.ActiveMonth.Year, mCalendar.ActiveMonth.Month, 1)) || 

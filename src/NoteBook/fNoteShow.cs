@@ -149,6 +149,10 @@ namespace Notebook
             }
             set
             {
+                // Leaving one edit mode for another first saves it, as leaving for NoteView does.
+                if (_EditMode != NoteViewMode.NoteView && value != NoteViewMode.NoteView)
+                    EditMode = NoteViewMode.NoteView;
+
                 switch (value)
                 {
                     //Режим отображения текста
@@ -549,6 +553,7 @@ namespace Notebook
         private void закрытьToolStripMenuItem_Click(object sender, EventArgs e)
         {
             CloseNote();
+            cBase.CurrentlyReminding = false;
         }
 
         /// <summary>

@@ -274,6 +274,9 @@ namespace Organizer.Tests
             Assert.Equal("Новый текст", n.Text);
             Assert.Equal(new[] { "Новый текст" }, Listed());
 
+            // Text typed before turning to the reminder is kept with it.
+            T.Click(w, "bEdit_Click");
+            Control<TextBox>(w, "tbText").Text = "Текст";
             T.Click(w, "редактироватьНапоминаниеToolStripMenuItem_Click");
             DateTime when = new DateTime(2030, 5, 6, 7, 8, 9);
             Control<DateTimePicker>(w, "dtpDate").Value = when;
@@ -282,6 +285,7 @@ namespace Organizer.Tests
             Control<NumericUpDown>(w, "numRemindInterval").Value = 5;
             Control<CheckBox>(w, "chkPinned").Checked = false;
             T.Click(w, "bSave_Click");
+            Assert.Equal("Текст", n.Text);
             Assert.Equal(when, n.ActivateTime);
             Assert.Equal(3, n.RemindsLeft);
             Assert.Equal(new TimeSpan(0, 5, 0), n.RemindInterval);
@@ -297,7 +301,7 @@ namespace Organizer.Tests
             Assert.Equal(Color.LightGreen.ToArgb(), List.Items[0].BackColor.ToArgb());
 
             T.Click(w, "копироватьВБуферToolStripMenuItem_Click");
-            Assert.Equal("Новый текст", Clipboard.GetText());
+            Assert.Equal("Текст", Clipboard.GetText());
 
             // Pinned, the window does not count down to its fade.
             int showTime = T.F<int>(w, "ShowTime");
@@ -612,6 +616,33 @@ namespace Organizer.Tests
             finally
             {
                 File.Delete(file);
+            }
+        }
+
+        [Fact]
+        public void Start_WithADamagedNotesFile_CopiesItAside()
+        {
+            // The program itself starts beside its settings and a file that is no notes file.
+            string dir = Path.GetDirectoryName(typeof(fMainForm).Assembly.Location);
+            string settings = Path.Combine(dir, "Settings_" + Environment.UserName + ".xml");
+            string notes = Path.Combine(dir, "Notes_" + Environment.UserName + ".dat");
+            File.WriteAllText(settings, "<Settings><CommonSettings><ProgramVersion>3</ProgramVersion></CommonSettings></Settings>");
+            File.WriteAllText(notes, "не заметки");
+            System.Diagnostics.Process organizer = System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo("mono", "Organizer.exe") { UseShellExecute = false, WorkingDirectory = dir });
+            try
+            {
+                for (int i = 0; i < 100 && !File.Exists(notes + ".bak"); i++)
+                    Thread.Sleep(200);
+                Assert.Equal("не заметки", File.ReadAllText(notes + ".bak"));
+            }
+            finally
+            {
+                if (!organizer.HasExited)
+                    organizer.Kill();
+                organizer.WaitForExit();
+                File.Delete(settings);
+                File.Delete(notes);
+                File.Delete(notes + ".bak");
             }
         }
 

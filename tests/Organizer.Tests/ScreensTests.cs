@@ -170,11 +170,29 @@ namespace Organizer.Tests
         [InlineData("2-3-4", "-5")]
         [InlineData("2^3", "8")]
         [InlineData("3*-2", "-6")]
+        [InlineData("(1+2)-3", "0")]
+        [InlineData("5 - 3", "2")]
+        [InlineData("-(2+3)*2", "-10")]
         [InlineData("-1,5+1", "-0,5")]
         [InlineData("1.5*2", "3")]
         public void CalculatorRules_PrecedenceBracketsUnaryMinusDecimals(string expression, string expected)
         {
             Assert.Equal(expected, Calc(expression));
+        }
+
+        [Fact]
+        public void CalculatorRules_DecimalsReadAlikeWhereTheCultureUsesADot()
+        {
+            System.Globalization.CultureInfo was = System.Threading.Thread.CurrentThread.CurrentCulture;
+            System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("en-US");
+            try
+            {
+                Assert.Equal("2.5", Calc("0.5*3+1"));
+            }
+            finally
+            {
+                System.Threading.Thread.CurrentThread.CurrentCulture = was;
+            }
         }
 
         [Theory]
