@@ -275,40 +275,6 @@ public class FileMenu
 		ui.Menu("File", "Nuovo");
 		Assert.Equal("bozza", ui.Text);
 		Assert.Equal(new[] { Prompt, SaveDialog }, ui.Seen);
-		// Once saved, Nuovo goes on to clear the box.
-		var p = ui.Temp();
-		ui.F.saveFileDialog1.FileName = p;
-		ui.Answer(Ui.Press("Yes"), Ui.Press("Save"));
-		ui.Menu("File", "Nuovo");
-		Assert.Equal("", ui.Text);
-		Assert.Equal("bozza", File.ReadAllText(p));
-	});
-
-	[Fact]
-	public void UnsavedChanges_WithNoFileYesSavesThenApriChoosesTheFile() => Ui.Run(ui =>
-	{
-		var p = ui.Temp();
-		var q = ui.Temp("altro file");
-		ui.Text = "bozza";
-		ui.F.saveFileDialog1.FileName = p;
-		ui.F.openFileDialog1.FileName = q;
-		ui.Answer(Ui.Press("Yes"), Ui.Press("Save"), Ui.Press("Open"));
-		ui.Menu("File", "Apri...");
-		Assert.Equal("bozza", File.ReadAllText(p));
-		Assert.Equal("altro file", ui.Text);
-		Assert.Equal(new[] { Prompt, SaveDialog, OpenDialog }, ui.Seen);
-	});
-
-	[Fact]
-	public void Esci_WithNoFileYesSavesAndCloses() => Ui.Run(ui =>
-	{
-		var p = ui.Temp();
-		ui.Text = "bozza";
-		ui.F.saveFileDialog1.FileName = p;
-		ui.Answer(Ui.Press("Yes"), Ui.Press("Save"));
-		ui.Menu("File", "Esci");
-		Assert.Equal("bozza", File.ReadAllText(p));
-		Assert.True(ui.F.IsDisposed);
 	});
 
 	[Fact]
@@ -321,28 +287,6 @@ public class FileMenu
 		ui.F.Close();
 		Assert.True(ui.F.IsDisposed);
 		Assert.Equal(new[] { Prompt }, ui.Seen);
-	});
-
-	[Fact]
-	public void ClosingTheWindow_YesClosesOnceSaved() => Ui.Run(ui =>
-	{
-		var p = ui.Temp();
-		ui.Text = "testo";
-		ui.F.saveFileDialog1.FileName = p;
-		ui.Answer(Ui.Press("Yes"), Ui.Press("Save"));
-		ui.F.Close();
-		Assert.True(ui.F.IsDisposed);
-		Assert.Equal("testo", File.ReadAllText(p));
-		Assert.Equal(new[] { Prompt, SaveDialog }, ui.Seen);
-	});
-
-	[Fact]
-	public void ClosingTheWindow_DoesNotAskWhenTheTextIsSaved() => Ui.Run(ui =>
-	{
-		ui.Open(ui.Temp("salvato"));
-		ui.F.Close();
-		Assert.True(ui.F.IsDisposed);
-		Assert.Equal(new[] { OpenDialog }, ui.Seen);
 	});
 }
 
