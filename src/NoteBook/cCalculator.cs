@@ -71,7 +71,6 @@ namespace Notebook
                             break; 
                         }
                         RPN.Enqueue(op);
-                        opa = op;
                     }
 
                     // A ')' that empties the stack without meeting '(' has no partner.
@@ -99,7 +98,6 @@ namespace Notebook
                         if (Priority(c.ToString()) <= Priority(op))
                         {
                             RPN.Enqueue(op);
-                            opa = op;
                         }
                         else
                         {
