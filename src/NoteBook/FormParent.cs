@@ -2,18 +2,7 @@ using System;
 using System.IO;
 using System.Collections.Generic;
 using System.ComponentModel;
-using System.Runtime.CompilerServices;
-using System.Runtime.Serialization.Formatters;
 using System.Runtime.Serialization.Formatters.Binary;
-using System.Resources;
-using System.Configuration.Assemblies;
-using System.Diagnostics.SymbolStore;
-using System.Security.Authentication;
-using System.Security.Cryptography;
-using System.Security.Cryptography.X509Certificates;
-using Microsoft.Win32;
-using System.Security.Principal;
-using System.Runtime.ConstrainedExecution;
 using System.Windows.Forms;
 
 namespace NoteBook {
@@ -30,8 +19,8 @@ namespace NoteBook {
 		private System.Windows.Forms.MenuItem menuExit;
 		private System.Windows.Forms.MenuItem menuSeparator1;
 		private System.Windows.Forms.MenuItem menuSeparator2;
-		private System.Windows.Forms.MenuItem menuItem1;
-		private System.Windows.Forms.MenuItem menuItem2;
+		private System.Windows.Forms.MenuItem menuHelp;
+		private System.Windows.Forms.MenuItem menuAbout;
 		private System.ComponentModel.Container components = null;
 		// Set once exit is confirmed: Application.Exit raises Closing, which calls Exit again.
 		private bool exiting = false;
@@ -60,11 +49,11 @@ namespace NoteBook {
 			this.menuSaveAs = new System.Windows.Forms.MenuItem();
 			this.menuSeparator2 = new System.Windows.Forms.MenuItem();
 			this.menuExit = new System.Windows.Forms.MenuItem();
-			this.menuItem1 = new System.Windows.Forms.MenuItem();
-			this.menuItem2 = new System.Windows.Forms.MenuItem();
+			this.menuHelp = new System.Windows.Forms.MenuItem();
+			this.menuAbout = new System.Windows.Forms.MenuItem();
 			this.mainMenu.MenuItems.AddRange(new System.Windows.Forms.MenuItem[] {
 																				  this.menuRecord,
-																				  this.menuItem1});
+																				  this.menuHelp});
 			this.menuRecord.Index = 0;
 			this.menuRecord.MenuItems.AddRange(new System.Windows.Forms.MenuItem[] {
 																					this.menuNew,
@@ -96,12 +85,12 @@ namespace NoteBook {
 			this.menuExit.Index = 6;
 			this.menuExit.Text = "&Выход";
 			this.menuExit.Click += new System.EventHandler(this.menuExit_Click);
-			this.menuItem1.Index = 1;
-			this.menuItem1.MenuItems.AddRange(new System.Windows.Forms.MenuItem[] {
-																					  this.menuItem2});
-			this.menuItem1.Text = "Справка";
-			this.menuItem2.Index = 0;
-			this.menuItem2.Text = "О про&грамме";
+			this.menuHelp.Index = 1;
+			this.menuHelp.MenuItems.AddRange(new System.Windows.Forms.MenuItem[] {
+																					  this.menuAbout});
+			this.menuHelp.Text = "Справка";
+			this.menuAbout.Index = 0;
+			this.menuAbout.Text = "О про&грамме";
 			this.AutoScaleBaseSize = new System.Drawing.Size(5, 13);
 			this.ClientSize = new System.Drawing.Size(632, 433);
 			this.IsMdiContainer = true;

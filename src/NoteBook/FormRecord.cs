@@ -2,18 +2,7 @@ using System;
 using System.IO;
 using System.Collections;
 using System.ComponentModel;
-using System.Runtime.CompilerServices;
-using System.Runtime.Serialization.Formatters;
 using System.Runtime.Serialization.Formatters.Binary;
-using System.Resources;
-using System.Configuration.Assemblies;
-using System.Diagnostics.SymbolStore;
-using System.Security.Authentication;
-using System.Security.Cryptography;
-using System.Security.Cryptography.X509Certificates;
-using Microsoft.Win32;
-using System.Security.Principal;
-using System.Runtime.ConstrainedExecution;
 using System.Windows.Forms;
 using System.Drawing;
 
