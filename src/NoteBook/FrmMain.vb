@@ -115,7 +115,6 @@ Public Class FrmMain
         ' Every new document gets a DataObject holding the current text, unprotected until it is
         ' saved as PPTF.
         FileData = New DataObject
-        FileData = New DataObject
         FileData.Init("12345", Text1.Text, False)
         Text1.Focus()
     End Sub
@@ -147,7 +146,7 @@ Public Class FrmMain
         Dim M As Integer = Int32.Parse(Text2.Text)
         M = M + 1
         If (M = 5) Then
-            Text2.Text = CType(0, String)
+            Text2.Text = "0"
             BlnChanged = True
         ElseIf (StrPath <> "") Then
             Text2.Text = M.ToString
@@ -227,16 +226,16 @@ Public Class FrmMain
         Textalignment.Enabled = True
     End Sub
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FrmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Timer1.Enabled = False
         StartNew()
     End Sub
 
-    Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FrmMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Unload()
     End Sub
 
-    Private Sub Form1_Activated(sender As Object, e As EventArgs) Handles Me.Activated
+    Private Sub FrmMain_Activated(sender As Object, e As EventArgs) Handles Me.Activated
 
         ' Enable the cut and Copy controls on the Edit menu if a range of text is selected otherwise disable.
         If Text1.SelectedText = "" Then
@@ -306,8 +305,6 @@ Public Class FrmMain
     End Sub
 
     Private Sub SelAll_Click(sender As Object, e As EventArgs) Handles SelAll.Click
-        Dim strTemp As String
-        strTemp = Text1.Text
         Text1.SelectionStart = 0
         Text1.SelectionLength = Len(Text1.Text)
         Text1.Focus()

@@ -1,4 +1,4 @@
-Namespace Notebook
+Namespace NoteBook
 ''' <summary>
 ''' Carries the current selection between forms, which pass it by these globals instead of by
 ''' arguments.

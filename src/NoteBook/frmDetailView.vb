@@ -1,6 +1,6 @@
 Imports System.Data.SQLite
 
-Namespace Notebook
+Namespace NoteBook
 ''' <summary>
 ''' Shows the one entry whose CID the entries form put in gv_childInt: its date, title and text.
 ''' </summary>

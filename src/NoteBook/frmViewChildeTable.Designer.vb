@@ -1,4 +1,4 @@
-Namespace Notebook
+Namespace NoteBook
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmViewChildeTable
     Inherits System.Windows.Forms.Form

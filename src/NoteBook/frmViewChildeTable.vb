@@ -1,6 +1,6 @@
 Imports System.Data.SQLite
 
-Namespace Notebook
+Namespace NoteBook
 ''' <summary>
 ''' Lists the entries for the month and year picked on the parent form, with column 0 holding each
 ''' entry's CID.

@@ -1,6 +1,6 @@
 Imports System.Data.SQLite
 
-Namespace Notebook
+Namespace NoteBook
 ''' <summary>
 ''' Lists every month and year; a pick passes its PID, month and year to the entries form.
 ''' </summary>
