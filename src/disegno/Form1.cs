@@ -396,15 +396,15 @@ namespace disegno
 		{
 			try
 			{
-				string nomefile0=openFileDialog1.FileName;
-				System.IO.FileStream file = new System.IO.FileStream(nomefile0, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Read);
+				string nomefile=openFileDialog1.FileName;
+				System.IO.FileStream file = new System.IO.FileStream(nomefile, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Read);
 				System.IO.StreamReader stream = new System.IO.StreamReader(file);
 				textBox1.Text = stream.ReadToEnd();
 				stream.Close();
 				file.Close();
 				// The path is stored only once the file is read, so a failed read leaves no file
 				// for Save to write over.
-				percorso=nomefile0;
+				percorso=nomefile;
 			}
 			catch(Exception a)
 			{
@@ -520,15 +520,14 @@ namespace disegno
 		{
 			try
 			{
-			string percorso2= percorso;
 				// An empty or stale path makes File.Exists return false, so Save falls back to the
 				// Save As dialog.
 				if (System.IO.File.Exists(percorso) == true)
 				{
 					// The file is deleted first because OpenOrCreate alone does not truncate it.
 					// Shorter text would otherwise leave old bytes at the end.
-					System.IO.File.Delete(percorso2);
-					System.IO.FileStream file = new System.IO.FileStream(percorso2, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write);
+					System.IO.File.Delete(percorso);
+					System.IO.FileStream file = new System.IO.FileStream(percorso, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write);
 					System.IO.StreamWriter stream = new System.IO.StreamWriter(file);
 					stream.Write(textBox1.Text);
 					stream.Close();
@@ -648,9 +647,7 @@ namespace disegno
 					linee = 1;
 					caratteri = 0;
 				}
-				string linee2=Convert.ToString(linee);
-				string caratteri2=Convert.ToString(caratteri);
-				toolStripStatusLabel1.Text = "Linee: " + linee2 + ", caratteri: " + caratteri2;
+				toolStripStatusLabel1.Text = "Linee: " + linee + ", caratteri: " + caratteri;
 			}
 			catch(Exception a)
 			{
