@@ -8,6 +8,7 @@ namespace Notebook
 		public enum tMoonPhases { Waxing_crescent, First_quarter, Waxing_gibbous, FULL, Waning_gibbous, Last_quarter, Waning_crescent, NEW }
 
 		private DateTime _Date;
+		private const double SynodicMonth = 29.530588853;
 		
 		// вычисленные значения
 		public double AG; // % возраст Луны в днях ($\lambda_\odot - \lambda_m$)
@@ -31,9 +32,7 @@ namespace Notebook
 		{
 			get
 			{
-				double LD = 29.530588853;
-				int i = (int)((double)MoonImages.ilMoon16.Images.Count * AG / LD);
-				return i;
+				return (int)(MoonImages.ilMoon16.Images.Count * AG / SynodicMonth);
 			}
 		}
 
@@ -188,7 +187,7 @@ namespace Notebook
 				if (JD > 2299160) JD = JD - K3;
 
 				// -- модифицированная формула Л. Е. Оксепа
-				ff = normalize((JD - 2451550.1) / 29.530588853); AG = ff * 29.530588853;
+				ff = normalize((JD - 2451550.1) / SynodicMonth); AG = ff * SynodicMonth;
 
 				ff *= 2 * Math.PI; // gem
 
@@ -213,7 +212,7 @@ namespace Notebook
 		    return v;
 		}
 
-		public DateTime Date2_
+		public DateTime MeeusDate
 		{ // get и set - обязательны!
 			get
 			{
@@ -231,7 +230,7 @@ namespace Notebook
 
 				double JD2000 = 2451550.09766 + 29.530588861 * Y + 0.00015437 * k2 - 0.00000015 * k3 + 0.00000000073 * k4;
 
-				double ff = normalize((JD2000 - 2451550.1) / 29.530588853); AG = ff * 29.53;
+				double ff = normalize((JD2000 - 2451550.1) / SynodicMonth); AG = ff * 29.53;
 
 				// -- более точная формула Джона Мееуса
 			}
