@@ -69,7 +69,7 @@ namespace Notebook
                 // Text that does not parse counts as 0.
                 if (!double.TryParse(xText, out xVal)) xVal = 0;
                 if (!double.TryParse(yText, out yVal)) yVal = 0;
-                compareResult = Math.Sign(xVal - yVal) * (sortAscending ? 1 : -1); ;
+                compareResult = Math.Sign(xVal - yVal) * (sortAscending ? 1 : -1);
             }
             if ((xTag == "d") || (xTag == "D"))
             {

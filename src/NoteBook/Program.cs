@@ -14,9 +14,9 @@ namespace Notebook
 			Application.EnableVisualStyles();
 			Application.SetCompatibleTextRenderingDefault(false);
             
-			fMainForm x = new fMainForm();
-            x.Visible = false;
-            Application.Run(x);
+			fMainForm MainForm = new fMainForm();
+            MainForm.Visible = false;
+            Application.Run(MainForm);
 		} // Main
 	} // Program
 }//Notebook

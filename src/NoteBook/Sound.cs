@@ -6,7 +6,7 @@ namespace Notebook
 {
     static class Sound
     {
-        private static Thread ts = null;
+        private static Thread PlayThread = null;
         private static string sound;
         [DllImport("winmm.dll")]
         static extern bool PlaySound(String lpszName, IntPtr hModule, uint dwFlags);
@@ -15,11 +15,11 @@ namespace Notebook
         {
             sound = Name;
             // PlaySound with flags 0 plays synchronously, so it runs on its own thread.
-            ts = new Thread(ps);
-            ts.Start();
+            PlayThread = new Thread(PlayInThread);
+            PlayThread.Start();
         }
 
-        private static void ps()
+        private static void PlayInThread()
         {
             PlaySound(sound, IntPtr.Zero, 0);
         }

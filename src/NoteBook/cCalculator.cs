@@ -26,9 +26,9 @@ namespace Notebook
             Stack<string> Operators = new Stack<string>();
             Queue<string> RPN = new Queue<string>();
             string op = "";
-            string opa = "";
+            string prev_token = "";
             bool u_minus = false;
-            bool b_minus;
+            bool bracket_found;
 
             for (int i = 0; i < Expression.Length; i++)
             {
@@ -46,8 +46,8 @@ namespace Notebook
                         RPN.Enqueue(Operand); 
                         if (u_minus) 
                             RPN.Enqueue("±"); 
-                        // opa keeps the previous token so the next '-' can be judged unary or binary.
-                        opa = Operand;
+                        // The previous token tells whether the next '-' is unary or binary.
+                        prev_token = Operand;
                     }
                     // A negated bracket is negated once its value is known: "±" waits under '('.
                     else if (u_minus && c == '(')
@@ -61,28 +61,28 @@ namespace Notebook
 
                 if (c == ')')
                 {
-                    b_minus = false;
+                    bracket_found = false;
                     while (Operators.Count != 0)
                     {
                         op = Operators.Pop();
                         if (op == "(") 
                         {
-                            b_minus = true; 
+                            bracket_found = true; 
                             break; 
                         }
                         RPN.Enqueue(op);
                     }
 
                     // A ')' that empties the stack without meeting '(' has no partner.
-                    if (!b_minus) throw new Exception("Несогласованные скобки");
-                    opa = ")";
+                    if (!bracket_found) throw new Exception("Несогласованные скобки");
+                    prev_token = ")";
                 }
 
                 if (IsOperator(c))
                 {
                     // A '-' at the start, after '(' or after another operator negates the next
                     // number rather than subtracting; after a number or ')' it subtracts.
-                    if (c == '-' && opa != ")" && (opa == "" || opa == "(" || !IsOperand(opa)))
+                    if (c == '-' && prev_token != ")" && (prev_token == "" || prev_token == "(" || !IsOperand(prev_token)))
                     {
                         u_minus = true;
                         continue;
@@ -106,7 +106,7 @@ namespace Notebook
                         }
                     }
                     Operators.Push(c.ToString());
-                    opa = c.ToString();
+                    prev_token = c.ToString();
                 }
             }
 
@@ -160,7 +160,7 @@ namespace Notebook
                 // becomes ','; Calculate relies on this to recognise its own results.
                 try
                 {
-                    double d = Convert.ToDouble(c.Replace('.', ','), CommaDecimal);
+                    Convert.ToDouble(c.Replace('.', ','), CommaDecimal);
                     return true;
                 }
                 catch

@@ -163,15 +163,13 @@ namespace Notebook
                 this.Modifiers = Modifiers;
                 this.Handler = Handler;
                 this.Id = Id;
-                bool Succsed = RegisterHotKey(handle, Id, Modifiers, Key);
-                if (!Succsed)
+                if (!RegisterHotKey(handle, Id, Modifiers, Key))
                     throw new ApplicationException("Hotkey allready in use");
             }
 
             public void Register()
             {
-                bool Succsed = RegisterHotKey(handle, Id, Modifiers, Key);
-                if (!Succsed)
+                if (!RegisterHotKey(handle, Id, Modifiers, Key))
                     throw new ApplicationException("Hotkey allready in use");
             }
 

@@ -317,7 +317,7 @@ namespace Notebook
             this.tsbExportPanel.Text = "Файлы";
             this.tsbExportPanel.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText;
             this.tsbExportPanel.ToolTipText = "Открыть панель экспорта/импорта";
-            this.tsbExportPanel.Click += new System.EventHandler(this.tsbSave_Click);
+            this.tsbExportPanel.Click += new System.EventHandler(this.tsbExportPanel_Click);
             // 
             // tsbHelp
             // 

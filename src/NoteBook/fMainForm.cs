@@ -7,8 +7,8 @@ namespace Notebook
 {
     public partial class fMainForm: Form
     {
-        private Font f1;
-        private Font f2;
+        private Font RegularFont;
+        private Font BoldFont;
 
         /// <summary>
         /// This returns true if c or any control nested under it at any depth has focus.
@@ -76,8 +76,8 @@ namespace Notebook
 
             // These fonts are built from the list's own font so that bold and regular rows match
             // it in size and family.
-            f1 = new Font(lvNotes.Font, FontStyle.Regular);
-            f2 = new Font(lvNotes.Font, FontStyle.Bold);
+            RegularFont = new Font(lvNotes.Font, FontStyle.Regular);
+            BoldFont = new Font(lvNotes.Font, FontStyle.Bold);
 
             aReminds.Clear();
             lvNotes.ListViewItemSorter = itemComparer;
@@ -109,7 +109,7 @@ namespace Notebook
                 // every note.
                 if (!tschkFilter.Checked || n.Text.Contains(tstbSearch.Text))
                 {
-                    ListViewItem i = this.lvNotes.Items.Add(n.ActivateTime.ToString()); ;
+                    ListViewItem i = this.lvNotes.Items.Add(n.ActivateTime.ToString());
                     i.SubItems.Add(n.CreationTime.ToString());
                     i.SubItems.Add(n.Text);
                     i.BackColor = n.ReminderColor;
@@ -118,9 +118,9 @@ namespace Notebook
                     // Bold marks notes kept by hand (HandClearing). Regular marks notes open to
                     // auto-clearing.
                     if (n.HandClearing)
-                        i.Font = f2;
+                        i.Font = BoldFont;
                     else
-                        i.Font = f1;
+                        i.Font = RegularFont;
                 }
             }
             // Refilling the list drops the selection, so the button states are recomputed here.
@@ -271,19 +271,19 @@ namespace Notebook
 
             if (lvNotes.SelectedItems.Count > 1)
             {
-                string costarka = "заметок";
+                string noteWord = "заметок";
                 // This picks the Russian plural form. Counts ending in 1, except 11, take
                 // "заметку"; counts ending in 2–4, except 12–14, take "заметки"; all others take
                 // "заметок". For example, 21 gives заметку, 3 and 22 give заметки, and 5 and 12
                 // give заметок.
                 if (lvNotes.SelectedItems.Count % 10 == 1 && lvNotes.SelectedItems.Count != 11)
-                    costarka = "заметку";
+                    noteWord = "заметку";
                 if (lvNotes.SelectedItems.Count % 10 >= 2 && lvNotes.SelectedItems.Count % 10 <= 4)
                 {
                     if (lvNotes.SelectedItems.Count < 10 || lvNotes.SelectedItems.Count > 20)
-                        costarka = "заметки";
+                        noteWord = "заметки";
                 }
-                if (MessageBox.Show("Уверены, что хотите удалить " + lvNotes.SelectedItems.Count.ToString() + " " + costarka + "?", "Удаление", MessageBoxButtons.YesNo, MessageBoxIcon.Question) == DialogResult.No)
+                if (MessageBox.Show("Уверены, что хотите удалить " + lvNotes.SelectedItems.Count.ToString() + " " + noteWord + "?", "Удаление", MessageBoxButtons.YesNo, MessageBoxIcon.Question) == DialogResult.No)
                     return;
             }
 
@@ -382,16 +382,16 @@ namespace Notebook
             miDelete.Text = "Удалить заметку";
             if (lvNotes.SelectedItems.Count > 1)
             {
-                string costarka = "заметок";
+                string noteWord = "заметок";
                 if (lvNotes.SelectedItems.Count % 10 == 1 && lvNotes.SelectedItems.Count != 11)
-                    costarka = "заметку";
+                    noteWord = "заметку";
                 if (lvNotes.SelectedItems.Count % 10 >= 2 && lvNotes.SelectedItems.Count % 10 <= 4)
                 {
                     if (lvNotes.SelectedItems.Count < 10 || lvNotes.SelectedItems.Count > 20)
-                        costarka = "заметки";
+                        noteWord = "заметки";
                 }
-                tsbDelete.ToolTipText = "Удалить " + lvNotes.SelectedItems.Count.ToString() + " " + costarka;
-                miDelete.Text = "Удалить " + lvNotes.SelectedItems.Count.ToString() + " " + costarka;
+                tsbDelete.ToolTipText = "Удалить " + lvNotes.SelectedItems.Count.ToString() + " " + noteWord;
+                miDelete.Text = "Удалить " + lvNotes.SelectedItems.Count.ToString() + " " + noteWord;
             }
         }
 
@@ -537,7 +537,7 @@ namespace Notebook
                 ((ListView)sender).Columns[e.Column].ImageIndex = 1;
         }
 
-        private void tsbSave_Click(object sender, EventArgs e)
+        private void tsbExportPanel_Click(object sender, EventArgs e)
         {
             tsExport.Visible = tsbExportPanel.Checked;
             // The list leaves room for the export strip when it is shown, plus 3 px. With the
@@ -592,9 +592,9 @@ namespace Notebook
             {
                 (i.Tag as cNote).HandClearing = (bool)tsbPin.Tag;
                 if ((i.Tag as cNote).HandClearing)
-                    i.Font = f2;
+                    i.Font = BoldFont;
                 else
-                    i.Font = f1;
+                    i.Font = RegularFont;
                 save = true;
             }
             if (save)
@@ -650,9 +650,9 @@ namespace Notebook
                         i.Tag = n;
                         i.ImageIndex = 2;
                         if (n.HandClearing)
-                            i.Font = f2;
+                            i.Font = BoldFont;
                         else
-                            i.Font = f1;
+                            i.Font = RegularFont;
                     }
                     else
                     {

@@ -283,7 +283,7 @@ namespace Notebook
 
                 //Устанавливаем прозрачность в полной,
                 //так как мы ее позже уменьшим
-                Opacity = (double)FadeTime / (double)cBase.ReminderFadeSteps;
+                Opacity = (double)FadeTime / cBase.ReminderFadeSteps;
             }
         }
 
@@ -297,7 +297,7 @@ namespace Notebook
             // Example with 10 steps: opacity goes 0.9, 0.8 … 0.0 over ten ticks, and the note
             // closes on the eleventh.
             if (FadeTime-- <= 0) CloseNote();
-            else Opacity = (double)FadeTime / (double)cBase.ReminderFadeSteps;
+            else Opacity = (double)FadeTime / cBase.ReminderFadeSteps;
         }
 
         private void fNoteShow_Shown(object sender, EventArgs e)
